@@ -202,7 +202,7 @@ Public Class JsonBookmarks
         For i = pnode.Nodes.IndexOf(startNode) To pnode.Nodes.Count - 1
             Dim cnode = pnode.Nodes.Item(i)
             If replace = "" Then
-                cnode.Tag = cnode.Tag.ToString.Substring(0, cnode.Tag.ToString.LastIndexOf(".") + 1) & cnode.Index.ToString() & ".children"
+                cnode.Tag = cnode.Tag.ToString.Substring(0, cnode.Tag.ToString.LastIndexOf("[") + 1) & cnode.Index.ToString() & "]"
                 rep = CStr(cnode.Tag)
             Else
                 cnode.Tag = replace & cnode.Tag.ToString.Substring(replace.Length)

@@ -436,6 +436,8 @@ Public Class frmMain
         Try
             HostName = URl.Remove(0, URl.IndexOf("://") + 3)
             HostName = HostName.Substring(0, HostName.IndexOf("/"))
+            ' A port is not part of the host name the IP lookup takes.
+            HostName = HostName.Split(":"c)(0)
         Catch ex As Exception
         End Try
 
@@ -454,6 +456,15 @@ Public Class frmMain
                 o_ChromeJsonBookmarks.RemoveCheckedItems()
             End If
         End If
+    End Sub
+
+    Private Sub cbSelectAll_Click(sender As Object, e As EventArgs) Handles cbSelectAll.Click
+        ' checkingAll makes AfterCheck skip its per-node update during the bulk change. A single
+        ' status update follows instead.
+        checkingAll = True
+        SetAllNodesChecked(currentAdvTree.Nodes, cbSelectAll.Checked)
+        SetControlStatus()
+        checkingAll = False
     End Sub
 
     Private Sub atIEBookmarks_AfterCheck(sender As Object, e As DevComponents.AdvTree.AdvTreeCellEventArgs) Handles atChromeBookmarks.AfterCheck, atEdgeBookmarks.AfterCheck

@@ -1,0 +1,212 @@
+Imports System.IO
+Imports System.Net
+Imports System.Reflection
+Imports DevComponents.AdvTree
+Imports FavoritesChecker
+Imports Xunit
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' 001: frmMain is created under Xvfb and driven behind the registration gate, on an Edge
+''' Bookmarks file made under a temporary LocalApplicationData.
+''' </summary>
+Public Class FavoritesCheckerTests
+    Private Shared ReadOnly dataHome As String = Path.Combine(Path.GetTempPath(), "fc_" & Guid.NewGuid().ToString("N"))
+    Private Shared ReadOnly edgeFile As String = Path.Combine(dataHome, "Microsoft", "Edge", "User Data", "Default", "Bookmarks")
+
+    Private Shared Function Link(id As Integer, name As String, url As String) As String
+        Return "{""id"":""" & id & """,""name"":""" & name & """,""date_added"":""13300000000000000"",""guid"":""g" & id & """,""type"":""url"",""url"":""" & url & """}"
+    End Function
+
+    ''' <summary>
+    ''' bookmark_bar: folder Dev (a, b) and link c; other: link d.
+    ''' </summary>
+    Private Shared Sub WriteBookmarks(urlA As String, urlB As String)
+        Directory.CreateDirectory(Path.GetDirectoryName(edgeFile))
+        File.WriteAllText(edgeFile, "{""roots"":{""bookmark_bar"":{""name"":""Bar"",""children"":[" &
+            "{""id"":""10"",""name"":""Dev"",""date_added"":""0"",""date_modified"":""0"",""guid"":""f"",""type"":""folder"",""children"":[" & Link(1, "a", urlA) & "," & Link(2, "b", urlB) & "]}," &
+            Link(3, "c", "http://c.example/") & "]}," &
+            """other"":{""name"":""Other"",""children"":[" & Link(4, "d", "http://d.example/x") & "]}},""sync_metadata"":""x""}")
+    End Sub
+
+    Private Shared Function Invoke(target As Object, name As String, ParamArray args() As Object) As Object
+        Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, args)
+    End Function
+
+    Private Shared Function Field(target As Object, name As String) As Object
+        Return target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(target)
+    End Function
+
+    ''' <summary>
+    ''' The steps of frmMain's Load that follow the registration gate.
+    ''' </summary>
+    Private Shared Function OpenBehindGate() As frmMain
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", dataHome)
+        Dim f As New frmMain
+        Invoke(f, "SetDPIScale")
+        Control.CheckForIllegalCrossThreadCalls = False
+        f.sbToggle.Tag = "Expand"
+        Invoke(f, "IniEdgeJosnBookmarks")
+        Invoke(f, "InitChromeJosnBookmarks")
+        f.GetType().GetField("initFinished", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, True)
+        Invoke(f, "SuperTabControl1_SelectedTabChanged", Nothing, Nothing)
+        Invoke(f, "StopCheck")
+        Return f
+    End Function
+
+    Private Shared Function Prop(target As Object, name As String) As Object
+        Return target.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(target)
+    End Function
+
+    Private Shared Function Edge(f As frmMain) As AdvTree
+        Return CType(Prop(f, "atEdgeBookmarks"), AdvTree)
+    End Function
+
+    Private Shared Function Find(f As frmMain) As DevComponents.DotNetBar.Controls.TextBoxX
+        Return CType(Prop(f, "tbxFind"), DevComponents.DotNetBar.Controls.TextBoxX)
+    End Function
+
+    Private Shared Function Links(tree As AdvTree) As List(Of Node)
+        Dim result As New List(Of Node)
+        Dim walk As Action(Of NodeCollection) = Sub(nodes)
+                                                    For Each n As Node In nodes
+                                                        If n.Cells(1).Text <> "" Then result.Add(n)
+                                                        walk(n.Nodes)
+                                                    Next
+                                                End Sub
+        walk(tree.Nodes)
+        Return result
+    End Function
+
+    <Fact>
+    Public Sub LoadFillsEdgeTabAndHidesMissingChrome()
+        WriteBookmarks("http://a.example/", "http://b.example/")
+        Dim f = OpenBehindGate()
+        Assert.Equal(2, Edge(f).Nodes.Count)
+        Dim dev As Node = Edge(f).Nodes(0).Nodes(0)
+        Assert.Equal("Dev", dev.Text)
+        Assert.Equal("http://a.example/", dev.Nodes(0).Cells(1).Text)
+        Assert.Equal(DateTime.FromFileTimeUtc(133000000000000000L).ToLocalTime().ToString, dev.Nodes(0).Cells(2).Text)
+        Assert.False(f.stiChrome.Visible)
+        Assert.EndsWith(" 4", f.liStatus.Text)
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub StartCheckMarksFailingLinksAndCountsThem()
+        Dim port As Integer = New Random().Next(20000, 40000)
+        Using listener As New HttpListener
+            listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
+            listener.Start()
+            listener.BeginGetContext(AddressOf Answer, listener)
+            WriteBookmarks("http://127.0.0.1:" & port & "/ok", "http://127.0.0.1:" & port & "/missing")
+            Dim f = OpenBehindGate()
+            Module_Options.FCTimeout = 5
+            Module_Options.FCThreadNumber = 1
+            Dim nodes As List(Of Node) = Links(Edge(f))
+            ' Only the two local links are checked; the example.com ones stay out of the run.
+            Dim edgeList As List(Of Node) = CType(Field(f, "listCheckedNodesEdge"), List(Of Node))
+            edgeList.RemoveAll(Function(n) Not n.Cells(1).Text.Contains("127.0.0.1"))
+            Invoke(f, "btnXStartCheck_Click", Nothing, EventArgs.Empty)
+            Dim until As Date = Now.AddSeconds(30)
+            Do While f.btnxStartCheck.Tag.ToString <> "Start" AndAlso Now < until
+                Application.DoEvents()
+                Threading.Thread.Sleep(50)
+            Loop
+            Assert.Equal("127.0.0.1", nodes(0).Cells(6).Text)
+            Assert.False(nodes(0).Checked)
+            Assert.True(nodes(1).Checked)
+            Assert.StartsWith("404", nodes(1).Cells(7).Text)
+            Assert.EndsWith(" 1.", f.liStatus.Text)
+            f.Dispose()
+        End Using
+    End Sub
+
+    Private Shared Sub Answer(result As IAsyncResult)
+        Dim listener = CType(result.AsyncState, HttpListener)
+        Try
+            Dim context = listener.EndGetContext(result)
+            listener.BeginGetContext(AddressOf Answer, listener)
+            context.Response.StatusCode = If(context.Request.Url.AbsolutePath = "/ok", 200, 404)
+            context.Response.Close()
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DeleteRewritesFileWithoutCheckedSiblings()
+        WriteBookmarks("http://a.example/", "http://b.example/")
+        Dim tree As New AdvTree
+        Dim bookmarks As New JsonBookmarks(edgeFile, tree)
+        bookmarks.GetBookmarks()
+        ' Two neighbours in one folder: the second one's path shifts when the first is removed.
+        tree.Nodes(0).Nodes(0).Nodes(0).Checked = True
+        tree.Nodes(0).Nodes(0).Nodes(1).Checked = True
+        bookmarks.RemoveCheckedItems()
+        Assert.Equal(0, tree.Nodes(0).Nodes(0).Nodes.Count)
+        Dim saved As String = File.ReadAllText(edgeFile)
+        Assert.DoesNotContain("a.example", saved)
+        Assert.DoesNotContain("b.example", saved)
+        Assert.Contains("c.example", saved)
+        Assert.DoesNotContain("sync_metadata", saved)
+    End Sub
+
+    <Fact>
+    Public Sub FindSelectAllToggleAndOpenState()
+        WriteBookmarks("http://a.example/", "http://b.example/")
+        Dim f = OpenBehindGate()
+        Assert.False(f.btnxOpen.Enabled)
+        Find(f).Text = "d.example"
+        Invoke(f, "tbxFind_ButtonCustomClick", Nothing, EventArgs.Empty)
+        Assert.Equal("d", Edge(f).SelectedNode.Text)
+        Assert.Equal("1/1", Find(f).ButtonCustom.Text)
+        Invoke(f, "SetControlStatus")
+        Assert.True(f.btnxOpen.Enabled)
+        Find(f).Text = "d.exampl"
+        Assert.Equal("", Find(f).ButtonCustom.Text)
+
+        f.cbSelectAll.Checked = True
+        Invoke(f, "cbSelectAll_Click", Nothing, EventArgs.Empty)
+        Assert.All(Links(Edge(f)), Sub(n) Assert.True(n.Checked))
+        Assert.True(f.btnxDelete.Enabled)
+
+        Invoke(f, "sbToggle_Click", Nothing, EventArgs.Empty)
+        Assert.False(Edge(f).Nodes(0).Expanded)
+        Invoke(f, "sbToggle_Click", Nothing, EventArgs.Empty)
+        Assert.True(Edge(f).Nodes(0).Nodes(0).Expanded)
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub OptionsSaveDefaultAndCancel()
+        Module_Options.FCTimeout = 10
+        Module_Options.FCThreadNumber = 3
+        Dim o As New frmOptions
+        o.Show()
+        Assert.Equal(10D, o.nudTimeOut.Value)
+        o.nudThreadNumber.Value = 7
+        Invoke(o, "btnXCancel_Click", Nothing, EventArgs.Empty)
+        Assert.Equal(3, Module_Options.FCThreadNumber)
+
+        o = New frmOptions
+        o.Show()
+        Invoke(o, "btnXDefault_Click", Nothing, EventArgs.Empty)
+        Assert.Equal(5D, o.nudThreadNumber.Value)
+        o.nudTimeOut.Value = 20
+        Invoke(o, "btnXOK_Click", Nothing, EventArgs.Empty)
+        Assert.Equal(CByte(20), Module_Options.FCTimeout)
+        Assert.Equal(5, Module_Options.FCThreadNumber)
+    End Sub
+
+    <Fact>
+    Public Sub WindowBoundsComeBackAtNextStart()
+        WriteBookmarks("http://a.example/", "http://b.example/")
+        Dim f = OpenBehindGate()
+        f.Bounds = New Rectangle(40, 50, 700, 500)
+        f.Dispose()
+        f = OpenBehindGate()
+        Assert.Equal(New Rectangle(40, 50, 700, 500), f.Bounds)
+        f.Dispose()
+    End Sub
+End Class
