@@ -163,6 +163,17 @@ Public Class FavoritesCheckerTests
         Assert.Equal("1/1", Find(f).ButtonCustom.Text)
         Invoke(f, "SetControlStatus")
         Assert.True(f.btnxOpen.Enabled)
+        ' Open hands the selected link's URL to the shell; a script stands in for the URL here.
+        Dim script As String = Path.Combine(dataHome, "open.sh")
+        File.WriteAllText(script, "#!/bin/sh" & vbLf & "touch '" & script & ".done'" & vbLf)
+        Process.Start("chmod", "+x " & script).WaitForExit()
+        Edge(f).SelectedNode.Cells(1).Text = script
+        Invoke(f, "btnxOpen_Click", Nothing, EventArgs.Empty)
+        Dim until As Date = Now.AddSeconds(10)
+        Do Until File.Exists(script & ".done") OrElse Now > until
+            Threading.Thread.Sleep(50)
+        Loop
+        Assert.True(File.Exists(script & ".done"))
         Find(f).Text = "d.exampl"
         Assert.Equal("", Find(f).ButtonCustom.Text)
 
