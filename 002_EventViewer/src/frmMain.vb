@@ -26,21 +26,21 @@ Public Class frmMain
     Dim imgInformation As Image = GetSystemImageresDLLImageByDPI(76, 16)
 
     ''' <summary>
-    ''' Localized texts, filled only by MultiLanguage when the language is not English.
+    ''' English texts, replaced by MultiLanguage when the language is not English.
     ''' </summary>
-    Dim str1 As String = ""
-    Dim str2 As String = ""
-    Dim str3 As String = ""
-    Dim str4 As String = ""
-    Dim str5 As String = ""
-    Dim str6 As String = ""
-    Dim str7 As String = ""
-    Dim str8 As String = ""
-    Dim str9 As String = ""
-    Dim str10 As String = ""
-    Dim str11 As String = ""
-    Dim str12 As String = ""
-    Dim str13 As String = ""
+    Dim str1 As String = "Event Log Query Conditions"
+    Dim str2 As String = "All"
+    Dim str3 As String = "Last & days"
+    Dim str4 As String = "Custom"
+    Dim str5 As String = "Critical"
+    Dim str6 As String = "Error"
+    Dim str7 As String = "Warning"
+    Dim str8 As String = "Information"
+    Dim str9 As String = "Search Online"
+    Dim str10 As String = "The start time cannot be later than the end time."
+    Dim str11 As String = "Events in &:"
+    Dim str12 As String = "Shown:"
+    Dim str13 As String = "Windows Event Viewer"
 
     Public Sub New()
 
@@ -88,13 +88,13 @@ Public Class frmMain
         Dim str5Split As String = str3.Replace("&", "")
 
         alist = New ArrayList()
-        alist.Add(str2 & "")
-        alist.Add(str3.Replace("&", "") & "")
-        alist.Add(str3.Replace("&", "") & "")
-        alist.Add(str3.Replace("&", "") & "")
-        alist.Add(str3.Replace("&", "") & "")
-        alist.Add(str3.Replace("&", "") & "")
-        alist.Add(str4 & "")
+        alist.Add(str2 & "=0")
+        alist.Add(str3.Replace("&", "3") & "=3")
+        alist.Add(str3.Replace("&", "7") & "=7")
+        alist.Add(str3.Replace("&", "30") & "=30")
+        alist.Add(str3.Replace("&", "110") & "=110")
+        alist.Add(str3.Replace("&", "365") & "=365")
+        alist.Add(str4 & "=-1")
         ComboBoxSetting.AddDataToComboBox(cbDateRange, alist)
         ' GroupEvent reads this value as a day count: 0 keeps all dates, a positive number keeps
         ' that many days back, and -1 uses the two date pickers.
@@ -346,7 +346,7 @@ Public Class frmMain
 
         GetEventsAndGroup()
         epQueryConditions.Expanded = False
-        SetButtonItemTextSymbolSize(biToggle, False, "c", "", DevComponents.DotNetBar.eSymbolSet.Segoe_MDL2_Assets, "")
+        SetButtonItemTextSymbolSize(biToggle, False, "", "", DevComponents.DotNetBar.eSymbolSet.Segoe_MDL2_Assets, "")
     End Sub
 
     Private Sub atEventLog_Click(sender As Object, e As EventArgs) Handles atEventLog.Click
@@ -364,7 +364,7 @@ Public Class frmMain
             SetButtonItemTextSymbolSize(biToggle, False, "c", "", DevComponents.DotNetBar.eSymbolSet.Segoe_MDL2_Assets, "")
         Else
             atEventLog.CollapseAll()
-            SetButtonItemTextSymbolSize(biToggle, False, "c", "", DevComponents.DotNetBar.eSymbolSet.Segoe_MDL2_Assets, "")
+            SetButtonItemTextSymbolSize(biToggle, False, "", "", DevComponents.DotNetBar.eSymbolSet.Segoe_MDL2_Assets, "")
         End If
     End Sub
 

@@ -255,8 +255,8 @@ Partial Public Class frmSecurityDeviceProgram
             If driveletter <> "" Then
                 Select Case 1
                     Case 1
-                        driveletter &= ":\"
-                        listUsedLetters.Add(driveletter.Substring(0, 1))
+                        driveletter &= "\"
+                        listUsedLetters.Add(driveletter.Substring(0, 2))
                         Dim str As String
                         If volumeLabel <> "" Then
                             str = driveletter & " (" & volumeLabel & ")"

@@ -39,9 +39,9 @@ Partial Public Class frmSecurityDeviceProgram
                 oNode.Cells.Add(New Cell(sDevIDMS))
                 oNode.Cells.Add(New Cell(sBootableMS))
                 oNode.Cells.Add(New Cell(sLengthMS))
-                ' The click handlers pass this DeviceID to the diskpart script as the disk number.
-                oNode.Tag = _item.DeviceID.ToString
-                DPI.SetAdvTreeNodeHeight(oNode)
+                ' The click handlers pass this disk index to the diskpart script as the disk number.
+                oNode.Tag = _item.DiskIndex.ToString
+                W11MPCL.DPI.SetAdvTreeNodeHeight(oNode)
                 atDiskWP.Nodes.Add(oNode)
             Catch ex As Exception
             End Try
@@ -265,7 +265,7 @@ Partial Public Class frmSecurityDeviceProgram
                             Dim nodeImage As Image = MyClsIcon.GetFileFolderDefaultImage(driveName, MyClsIcon.IconSize.Small)
                             If nodeImage Is Nothing Then nodeImage = MyClsIcon.GetSystemNullImageByDPI(16)
                             oNode.Image = nodeImage
-                            DPI.SetAdvTreeNodeHeight(oNode)
+                            W11MPCL.DPI.SetAdvTreeNodeHeight(oNode)
                             atDiskImmunity.Nodes.Add(oNode)
                     End Select
                 End If

@@ -438,6 +438,10 @@ Namespace DevComponents.AdvTree
                 g.SetClip(area)
                 If GridColumnLines Then g.DrawLine(SystemPens.ControlLight, left - 1, b.Top, left - 1, b.Bottom - 1)
             Next
+            ' Cells past the last column follow it on the row.
+            For i = _columns.Count To n.Cells.Count - 1
+                left += PaintCell(g, n.Cells(i), Rectangle.FromLTRB(left, b.Top, Math.Max(left, area.Right), b.Bottom), selected) + 12
+            Next
         End Sub
 
         ''' <summary>Draws indent, expand button, check box and node image; returns where the text starts.</summary>
