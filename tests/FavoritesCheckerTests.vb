@@ -119,6 +119,16 @@ Public Class FavoritesCheckerTests
             Assert.True(nodes(1).Checked)
             Assert.StartsWith("404", nodes(1).Cells(7).Text)
             Assert.EndsWith(" 1.", f.liStatus.Text)
+
+            ' Pause during a slow first request: the second link is never requested.
+            nodes(0).Cells(1).Text = "http://127.0.0.1:" & port & "/slow"
+            nodes(1).Cells(7).Text = "untouched"
+            Invoke(f, "btnXStartCheck_Click", Nothing, EventArgs.Empty)
+            Threading.Thread.Sleep(300)
+            Invoke(f, "btnXStartCheck_Click", Nothing, EventArgs.Empty)
+            Assert.Equal("Start", f.btnxStartCheck.Tag)
+            Threading.Thread.Sleep(2500)
+            Assert.Equal("untouched", nodes(1).Cells(7).Text)
             f.Dispose()
         End Using
     End Sub
@@ -128,7 +138,8 @@ Public Class FavoritesCheckerTests
         Try
             Dim context = listener.EndGetContext(result)
             listener.BeginGetContext(AddressOf Answer, listener)
-            context.Response.StatusCode = If(context.Request.Url.AbsolutePath = "/ok", 200, 404)
+            If context.Request.Url.AbsolutePath = "/slow" Then Threading.Thread.Sleep(1500)
+            context.Response.StatusCode = If(context.Request.Url.AbsolutePath = "/missing", 404, 200)
             context.Response.Close()
         Catch ex As Exception
         End Try
