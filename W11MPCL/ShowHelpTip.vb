@@ -1,10 +1,17 @@
 Namespace W11MPCL
     Public Class ShowHelpTip
         ''' <summary>
+        ''' The borderless dark window both notifications use.
+        ''' </summary>
+        Private Shared Function ToastForm() As Form
+            Return New Form With {.FormBorderStyle = FormBorderStyle.None, .ShowInTaskbar = False, .StartPosition = FormStartPosition.Manual, .TopMost = True, .BackColor = Color.FromArgb(64, 64, 64)}
+        End Function
+
+        ''' <summary>
         ''' Shows text in a small borderless window over owner for duration milliseconds.
         ''' </summary>
         Public Shared Sub ToastNotification(owner As Control, text As String, duration As Integer, position As DevComponents.DotNetBar.eToastPosition)
-            Dim toast As New Form With {.FormBorderStyle = FormBorderStyle.None, .ShowInTaskbar = False, .StartPosition = FormStartPosition.Manual, .TopMost = True, .BackColor = Color.FromArgb(64, 64, 64)}
+            Dim toast As Form = ToastForm()
             Dim label As New Label With {.Text = text, .AutoSize = True, .ForeColor = Color.White, .Padding = New Padding(12)}
             toast.Controls.Add(label)
             toast.ClientSize = label.PreferredSize
@@ -26,7 +33,8 @@ Namespace W11MPCL
         ''' closes after duration milliseconds.
         ''' </summary>
         Public Shared Async Function ShowToastAsync(iconFile As String, title As String, message As String, iconIndex As Integer, playSound As Boolean, duration As Integer) As System.Threading.Tasks.Task
-            Dim toast As New Form With {.FormBorderStyle = FormBorderStyle.None, .ShowInTaskbar = False, .StartPosition = FormStartPosition.Manual, .TopMost = True, .BackColor = Color.FromArgb(64, 64, 64), .Text = title}
+            Dim toast As Form = ToastForm()
+            toast.Text = title
             Dim panel As New FlowLayoutPanel With {.FlowDirection = FlowDirection.TopDown, .AutoSize = True, .Padding = New Padding(12)}
             panel.Controls.Add(New PictureBox With {.Image = MyClsIcon.ExtractSpecifiedSizeImageByDPI(iconFile, iconIndex, 32), .SizeMode = PictureBoxSizeMode.AutoSize})
             panel.Controls.Add(New Label With {.Text = title, .AutoSize = True, .ForeColor = Color.White, .Font = New Font(toast.Font, FontStyle.Bold)})
