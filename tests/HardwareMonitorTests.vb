@@ -172,25 +172,34 @@ Public Class HardwareMonitorTests
     End Sub
 
     ''' <summary>
-    ''' Without a window manager Mono cannot minimize a shown window, so the form is minimized
-    ''' before its window exists and then resized, which raises Resize as minimizing does. Load (which
-    ''' ends at the registration gate) is detached so that Show does not run it.
+    ''' Without a window manager Mono cannot minimize a shown window, so the test sets the state that
+    ''' Mono caches for the window (what a window manager's iconify leaves there) and runs the Resize
+    ''' handler as minimizing does. Load (which ends at the registration gate) is detached so that
+    ''' Show does not run it.
     ''' </summary>
     <Fact>
     Public Sub MinimizeHidesToTrayAndDoubleClickShows()
         Module_Config.MinToTray = True
         Dim f As New frmMain
         RemoveHandler f.Load, CType([Delegate].CreateDelegate(GetType(EventHandler), f, f.GetType().GetMethod("frmMain_Load", BindingFlags.NonPublic Or BindingFlags.Instance)), EventHandler)
+        f.Show()
+        f.Location = New Drawing.Point(100, 120)
+        Application.DoEvents()
         SetField(f, "initFinished", True)
-        f.WindowState = FormWindowState.Minimized
-        f.Width -= 10
+        Dim hwndType As Type = GetType(Form).Assembly.GetType("System.Windows.Forms.Hwnd")
+        Dim hwnd As Object = hwndType.GetMethod("ObjectFromHandle").Invoke(Nothing, {f.Handle})
+        hwndType.GetField("cached_window_state", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(hwnd, FormWindowState.Minimized)
+        Invoke(f, "frmMain_Resize", f, EventArgs.Empty)
+        Application.DoEvents()
         Assert.Equal({False, False, True}, {f.Visible, f.ShowInTaskbar, f.NotifyIcon1.Visible})
-        ' Show creates the window here for the first time, still minimized, and Mono raises Resize for
-        ' that; with the option on, the handler would hide it again before Normal is set.
+        ' Show raises Resize while the window still reads as minimized; with the option on, the
+        ' handler would hide it again before Normal is set.
         Module_Config.MinToTray = False
         Invoke(f, "NotifyIcon1_DoubleClick", Nothing, EventArgs.Empty)
+        Application.DoEvents()
         Assert.Equal({True, True, False}, {f.Visible, f.ShowInTaskbar, f.NotifyIcon1.Visible})
         Assert.Equal(FormWindowState.Normal, f.WindowState)
+        Assert.Equal(New Drawing.Point(100, 120), f.Location)
         f.Dispose()
     End Sub
 

@@ -191,12 +191,13 @@ Public Class frmMain
 
     Private Sub frmMain_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         If initFinished Then
-            ' With MinToTray on, minimizing hides the form into the tray. mniShow_Click reverses
-            ' each of these three steps.
+            ' With MinToTray on, minimizing hides the form into the tray. ShowInTaskbar re-creates the
+            ' window, so it is set before Hide, and at the position the window has now.
             If MinToTray AndAlso WindowState = FormWindowState.Minimized Then
                 NotifyIcon1.Visible = True
-                Hide()
+                StartPosition = FormStartPosition.Manual
                 ShowInTaskbar = False
+                Hide()
             End If
 
             If WindowState = FormWindowState.Maximized Then
