@@ -102,7 +102,8 @@ Public Class Windows11ManagerTests
             Assert.True(f.btnxUnmount.Enabled)
             Assert.False(f.btnxMount.Enabled)
         Next
-        Dim unlettered As New Node("Backup")
+        ' A volume with neither letter nor label has an empty text.
+        Dim unlettered As New Node("")
         f.atVolume.Nodes.Add(unlettered)
         f.atVolume.SelectedNode = unlettered
         Assert.True(f.btnxMount.Enabled)
@@ -131,14 +132,18 @@ Public Class Windows11ManagerTests
         f.GetType().GetField("diskRestoreFileName", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, script)
         Dim partition As New Node("Disk #7, Partition #0") With {.Tag = "7"}
         partition.Cells.Add(New Cell("K:"))
+        partition.Cells.Add(New Cell("True"))
         f.atDiskWP.Nodes.Add(partition)
         f.atDiskWP.SelectedNode = partition
         Assert.True(f.btnXEnableDiskWriteProtecion.Enabled AndAlso f.btnXRestoreDiskWriteProtection.Enabled)
 
+        ' The disk is bootable, so each click also shows the warning toast, a form owned by f.
         Click(f, "btnXEnableDiskWriteProtecion_Click")
         Assert.Equal({"select disk 7", "attributes disk set readonly"}, File.ReadAllLines(script))
+        Assert.Single(f.OwnedForms)
         Click(f, "btnXRestore_Click")
         Assert.Equal({"select disk 7", "attributes disk clear readonly"}, File.ReadAllLines(script))
+        Assert.Equal(2, f.OwnedForms.Length)
         File.Delete(script)
         f.Close()
     End Sub
@@ -244,9 +249,9 @@ Public Class Windows11ManagerTests
         Assert.True(f.atDiskImmunity.Nodes.Cast(Of Node).All(Function(n) n.Checked))
         Assert.True(f.btnXImmunize.Enabled AndAlso f.btnXUnimmunition.Enabled)
 
-        ' Drive Q: is a folder "Q:" in a scratch current directory. Under MONO_IOMAP Mono creates
-        ' Q:\AutoRun with its backslash as part of the name but removes Q:/AutoRun, so the
-        ' cancelled drive is one immunized as a folder AutoRun inside Q:.
+        ' Drive Q: is a folder "Q:" in a scratch current directory. Under MONO_IOMAP Mono's Exists
+        ' and CreateDirectory take Q:\AutoRun as one name with a backslash, but Delete takes it as
+        ' the folder AutoRun inside Q:, so before the cancel the folder is made in that form too.
         Dim home As String = Environment.CurrentDirectory
         Dim scratch As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
         Dim checkQ = Sub()
@@ -259,16 +264,17 @@ Public Class Windows11ManagerTests
                          q.Checked = True
                      End Sub
         Try
-            Environment.CurrentDirectory = Directory.CreateDirectory(Path.Combine(scratch, "immunize")).FullName
+            Environment.CurrentDirectory = Directory.CreateDirectory(scratch).FullName
             checkQ()
             Invoke(f, "btnXImmunize_Click", f.btnXImmunize, EventArgs.Empty)
             Assert.True(Directory.Exists("Q:\AutoRun"))
             Assert.DoesNotContain(f.atDiskImmunity.Nodes.Cast(Of Node), Function(n) n.Checked)
 
-            Environment.CurrentDirectory = Directory.CreateDirectory(Path.Combine(scratch, "cancel", "Q:", "AutoRun")).Parent.Parent.FullName
+            Dim autoRun As String = Directory.CreateDirectory(Path.Combine(scratch, "Q:", "AutoRun")).FullName
             checkQ()
+            Assert.True(Directory.Exists(autoRun))
             Invoke(f, "btnXUnimmunition_Click", f.btnXUnimmunition, EventArgs.Empty)
-            Assert.False(Directory.Exists("Q:\AutoRun"))
+            Assert.False(Directory.Exists(autoRun))
         Finally
             Environment.CurrentDirectory = home
             Process.Start("rm", "-r " & scratch).WaitForExit()

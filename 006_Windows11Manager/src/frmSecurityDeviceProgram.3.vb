@@ -370,7 +370,7 @@ Partial Public Class frmSecurityDeviceProgram
         End If
         ' Text with ":\" at positions 1 and 2 marks a lettered volume, which can only be
         ' unmounted; any other node can only be given a letter.
-        If atVolume.SelectedNode.Text.Substring(1, 2) = ":\" Then
+        If atVolume.SelectedNode.Text.IndexOf(":\") = 1 Then
             btnxMount.Enabled = False
             btnxUnmount.Enabled = True
         Else

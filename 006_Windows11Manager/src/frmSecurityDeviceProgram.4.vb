@@ -122,14 +122,14 @@ Partial Public Class frmSecurityDeviceProgram
         ' SelectedNode is not Nothing here, because SetControlStatusDWP enables this button only
         ' while a node is selected.
         SetDiskReadOnly(True, atDiskWP.SelectedNode.Tag.ToString)
-        If atDiskWP.SelectedNode.Cells(1).Text.Contains("True") Then
+        If atDiskWP.SelectedNode.Cells(2).Text.Contains("True") Then
             ShowHelpTip.ToastNotification(Me, str7, 5000, DevComponents.DotNetBar.eToastPosition.MiddleCenter)
         End If
     End Sub
 
     Private Sub btnXRestore_Click(sender As Object, e As EventArgs) Handles btnXRestoreDiskWriteProtection.Click
         SetDiskReadOnly(False, atDiskWP.SelectedNode.Tag.ToString)
-        If atDiskWP.SelectedNode.Cells(1).Text.Contains("True") Then
+        If atDiskWP.SelectedNode.Cells(2).Text.Contains("True") Then
             ShowHelpTip.ToastNotification(Me, str7, 5000, DevComponents.DotNetBar.eToastPosition.MiddleCenter)
         End If
     End Sub
@@ -201,6 +201,7 @@ Partial Public Class frmSecurityDeviceProgram
         OFDExe.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)
         ' Filter format is "label|pattern", so only .exe files can be picked.
         OFDExe.Filter = str14 + "|*.exe"
+        OFDExe.Multiselect = False
         If OFDExe.ShowDialog = Windows.Forms.DialogResult.OK Then
             o_MyClsSysSecurity.AddCanRunLivItem(atProgramRun, OFDExe.FileName)
         End If
