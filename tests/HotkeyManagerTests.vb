@@ -136,21 +136,33 @@ Public Class HotkeyManagerTests
         f.Dispose()
     End Sub
 
+    ''' <summary>
+    ''' The disabled row's stored ID is the atom the table hands out next, as after a restart.
+    ''' </summary>
     <Fact>
     Public Sub LoadRegistersEnabledItemsAndKeepsDisabledOnes()
+        Dim nextAtom As Integer = NativeMethods.GlobalAddAtom("probe")
+        NativeMethods.GlobalDeleteAtom(nextAtom)
+        Store("off", " Alt + F2", False, "/bin/true", "", nextAtom.ToString, Keys.F2)
         Store("on", " Ctrl + F1", True, "/bin/true", "", "5", Keys.F1)
-        Store("off", " Alt + F2", False, "/bin/true", "", "123", Keys.F2)
         Dim f = OpenBehindGate()
+        Dim label = Function(name As String) GetType(frmMain).GetProperty(name, Hidden).GetValue(f).Text
+        Assert.Equal({"Add File", "Add Folder", "Add URL", "Add Start Menu", "Add Utility", "Add Windows App", "Enable", "Disable", "Remove", "Remove All", "Options", "Backup", "Restore", "Edit", "Save"},
+                     {"biAddFile", "biAddFolder", "biAddURL", "biAddStartMenu", "biAddUtility", "biAddWindowsApp", "biEnable", "biDisable", "biRemove", "biRemoveAll", "biOptions", "biBackup", "biRestore", "gbEdit", "btnXSave"}.Select(label))
+        Assert.Equal({"Title", "Hotkeys", "Status", "Path", "Arguments", "Icon Path", "Icon Index"}, f.atHotkey.Columns.Cast(Of ColumnHeader).Take(7).Select(Function(c) c.Text))
         Assert.Equal(2, f.atHotkey.Nodes.Count)
-        Assert.Equal("Normal", f.atHotkey.Nodes(0).Cells(2).Text)
-        Assert.True(CInt(f.atHotkey.Nodes(0).Cells(7).Text) >= &HC000)
+        Assert.Equal("Normal", f.atHotkey.Nodes(1).Cells(2).Text)
+        Assert.True(CInt(f.atHotkey.Nodes(1).Cells(7).Text) >= &HC000)
         Assert.True(Registered(2, Keys.F1))
-        Assert.Equal("Disabled", f.atHotkey.Nodes(1).Cells(2).Text)
-        Assert.Equal("123", f.atHotkey.Nodes(1).Cells(7).Text)
-        Assert.Equal(SystemColors.GrayText, f.atHotkey.Nodes(1).Style.TextColor)
+        Assert.Equal("Disabled", f.atHotkey.Nodes(0).Cells(2).Text)
+        Assert.NotEqual(f.atHotkey.Nodes(0).Cells(7).Text, f.atHotkey.Nodes(1).Cells(7).Text)
+        Assert.Equal(SystemColors.GrayText, f.atHotkey.Nodes(0).Style.TextColor)
         Assert.False(Registered(1, Keys.F2))
+        f.atHotkey.SelectedNode = f.atHotkey.Nodes(0)
+        Invoke(f, "biEnable_Click", Nothing, EventArgs.Empty)
+        Assert.True(Registered(1, Keys.F2))
         f.Close()
-        Assert.False(Registered(2, Keys.F1))
+        Assert.False(Registered(2, Keys.F1) OrElse Registered(1, Keys.F2))
     End Sub
 
     <Fact>
@@ -255,6 +267,15 @@ Public Class HotkeyManagerTests
         Assert.Equal({"new", " Ctrl + Shift + F5", "Enabled", "/bin/true", "", "", "0", id, "116"}, GetHotkeyItems().Rows(0).ItemArray.Cast(Of String))
         Assert.False(Registered(2, Keys.F4))
         Assert.True(Registered(6, Keys.F5))
+
+        ' A disabled item keeps the new combination for Enable.
+        Invoke(f, "biDisable_Click", Nothing, EventArgs.Empty)
+        PressKeys(Keys.F12 Or Keys.Control)
+        Invoke(f, "tbHotkey_MouseClick", f.tbxHotkey, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Invoke(f, "btnXSave_Click", Nothing, EventArgs.Empty)
+        Invoke(f, "biEnable_Click", Nothing, EventArgs.Empty)
+        Assert.True(Registered(2, Keys.F12))
+        Assert.False(Registered(6, Keys.F5) OrElse Registered(2, Keys.F5))
         f.Close()
     End Sub
 

@@ -107,7 +107,7 @@ Partial Class frmMain
         Me.biAddFile.Name = "biAddFile"
         Me.biAddFile.Symbol = Global.Microsoft.VisualBasic.ChrW(59417)
         Me.biAddFile.SymbolSet = DevComponents.DotNetBar.eSymbolSet.Material
-        Me.biAddFile.Text = ":) "
+        Me.biAddFile.Text = "Add File"
         '
         'biAddFolder
         '
@@ -115,7 +115,7 @@ Partial Class frmMain
         Me.biAddFolder.Name = "biAddFolder"
         Me.biAddFolder.Symbol = Global.Microsoft.VisualBasic.ChrW(59417)
         Me.biAddFolder.SymbolSet = DevComponents.DotNetBar.eSymbolSet.Material
-        Me.biAddFolder.Text = "MsgBoxTitle"
+        Me.biAddFolder.Text = "Add Folder"
         '
         'biAddURL
         '
@@ -123,7 +123,7 @@ Partial Class frmMain
         Me.biAddURL.Name = "biAddURL"
         Me.biAddURL.Symbol = Global.Microsoft.VisualBasic.ChrW(59417)
         Me.biAddURL.SymbolSet = DevComponents.DotNetBar.eSymbolSet.Material
-        Me.biAddURL.Text = "Title"
+        Me.biAddURL.Text = "Add URL"
         '
         'biAddStartMenu
         '
@@ -131,7 +131,7 @@ Partial Class frmMain
         Me.biAddStartMenu.Name = "biAddStartMenu"
         Me.biAddStartMenu.Symbol = Global.Microsoft.VisualBasic.ChrW(59417)
         Me.biAddStartMenu.SymbolSet = DevComponents.DotNetBar.eSymbolSet.Material
-        Me.biAddStartMenu.Text = "Japanese"
+        Me.biAddStartMenu.Text = "Add Start Menu"
         '
         'biAddUtility
         '
@@ -140,7 +140,7 @@ Partial Class frmMain
         Me.biAddUtility.Name = "biAddUtility"
         Me.biAddUtility.Symbol = Global.Microsoft.VisualBasic.ChrW(59417)
         Me.biAddUtility.SymbolSet = DevComponents.DotNetBar.eSymbolSet.Material
-        Me.biAddUtility.Text = "SimpChinese"
+        Me.biAddUtility.Text = "Add Utility"
         '
         'biAddWindowsApp
         '
@@ -149,7 +149,7 @@ Partial Class frmMain
         Me.biAddWindowsApp.Name = "biAddWindowsApp"
         Me.biAddWindowsApp.Symbol = Global.Microsoft.VisualBasic.ChrW(59417)
         Me.biAddWindowsApp.SymbolSet = DevComponents.DotNetBar.eSymbolSet.Material
-        Me.biAddWindowsApp.Text = "TradChinese"
+        Me.biAddWindowsApp.Text = "Add Windows App"
         '
         'biEnable
         '
@@ -158,7 +158,7 @@ Partial Class frmMain
         Me.biEnable.Name = "biEnable"
         Me.biEnable.Symbol = Global.Microsoft.VisualBasic.ChrW(59420)
         Me.biEnable.SymbolSet = DevComponents.DotNetBar.eSymbolSet.Material
-        Me.biEnable.Text = "Continue"
+        Me.biEnable.Text = "Enable"
         '
         'biDisable
         '
@@ -166,7 +166,7 @@ Partial Class frmMain
         Me.biDisable.Name = "biDisable"
         Me.biDisable.Symbol = Global.Microsoft.VisualBasic.ChrW(59419)
         Me.biDisable.SymbolSet = DevComponents.DotNetBar.eSymbolSet.Material
-        Me.biDisable.Text = "SimplifiedChinese"
+        Me.biDisable.Text = "Disable"
         '
         'biRemove
         '
@@ -175,7 +175,7 @@ Partial Class frmMain
         Me.biRemove.Name = "biRemove"
         Me.biRemove.Symbol = Global.Microsoft.VisualBasic.ChrW(59412)
         Me.biRemove.SymbolSet = DevComponents.DotNetBar.eSymbolSet.Material
-        Me.biRemove.Text = "Delete"
+        Me.biRemove.Text = "Remove"
         '
         'biRemoveAll
         '
@@ -183,7 +183,7 @@ Partial Class frmMain
         Me.biRemoveAll.Name = "biRemoveAll"
         Me.biRemoveAll.Symbol = Global.Microsoft.VisualBasic.ChrW(59384)
         Me.biRemoveAll.SymbolSet = DevComponents.DotNetBar.eSymbolSet.Material
-        Me.biRemoveAll.Text = "ButtonItem4"
+        Me.biRemoveAll.Text = "Remove All"
         '
         'biOptions
         '
@@ -192,7 +192,7 @@ Partial Class frmMain
         Me.biOptions.Name = "biOptions"
         Me.biOptions.Symbol = Global.Microsoft.VisualBasic.ChrW(59397)
         Me.biOptions.SymbolSet = DevComponents.DotNetBar.eSymbolSet.Material
-        Me.biOptions.Text = "Save"
+        Me.biOptions.Text = "Options"
         '
         'biBackup
         '
@@ -200,7 +200,7 @@ Partial Class frmMain
         Me.biBackup.Name = "biBackup"
         Me.biBackup.Symbol = Global.Microsoft.VisualBasic.ChrW(59417)
         Me.biBackup.SymbolSet = DevComponents.DotNetBar.eSymbolSet.Material
-        Me.biBackup.Text = "Remove"
+        Me.biBackup.Text = "Backup"
         '
         'biRestore
         '
@@ -208,7 +208,7 @@ Partial Class frmMain
         Me.biRestore.Name = "biRestore"
         Me.biRestore.Symbol = Global.Microsoft.VisualBasic.ChrW(59387)
         Me.biRestore.SymbolSet = DevComponents.DotNetBar.eSymbolSet.Material
-        Me.biRestore.Text = "Name"
+        Me.biRestore.Text = "Restore"
         '
         'atHotkey
         '
@@ -261,31 +261,31 @@ Partial Class frmMain
         'chStatus
         '
         Me.chStatus.Name = "chStatus"
-        Me.chStatus.Text = "Previous Password"
+        Me.chStatus.Text = "Status"
         Me.chStatus.Width.Absolute = 100
         '
         'chPath
         '
         Me.chPath.Name = "chPath"
-        Me.chPath.Text = "Status"
+        Me.chPath.Text = "Path"
         Me.chPath.Width.Absolute = 150
         '
         'chArg
         '
         Me.chArg.Name = "chArg"
-        Me.chArg.Text = "Age"
+        Me.chArg.Text = "Arguments"
         Me.chArg.Width.Absolute = 150
         '
         'chIconPath
         '
         Me.chIconPath.Name = "chIconPath"
-        Me.chIconPath.Text = "Registration Date"
+        Me.chIconPath.Text = "Icon Path"
         Me.chIconPath.Width.Absolute = 150
         '
         'chIconIndex
         '
         Me.chIconIndex.Name = "chIconIndex"
-        Me.chIconIndex.Text = "Registered By"
+        Me.chIconIndex.Text = "Icon Index"
         Me.chIconIndex.Width.Absolute = 150
         '
         'chHotkeyID
@@ -348,7 +348,7 @@ Partial Class frmMain
         Me.gbEdit.Size = New System.Drawing.Size(816, 84)
         Me.gbEdit.TabIndex = 0
         Me.gbEdit.TabStop = False
-        Me.gbEdit.Text = "Author"
+        Me.gbEdit.Text = "Edit"
         '
         'tbxHotkey
         '
@@ -387,7 +387,7 @@ Partial Class frmMain
         Me.btnXSave.Size = New System.Drawing.Size(98, 30)
         Me.btnXSave.Style = DevComponents.DotNetBar.eDotNetBarStyle.VS2010
         Me.btnXSave.TabIndex = 5
-        Me.btnXSave.Text = "BTN Save"
+        Me.btnXSave.Text = "Save"
         '
         'OpenFileDialog1
         '

@@ -174,8 +174,8 @@ Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' A row with more than nine columns throws, and the empty Catch skips that row. Only enabled
-    ''' rows get a new atom and registration; disabled rows keep the ID read from the registry.
+    ''' A row with more than nine columns throws, and the empty Catch skips that row. Every row gets
+    ''' a new atom, so no two rows share an ID; only enabled rows are registered.
     ''' </summary>
     Private Sub GetHotkeyItem()
         Dim dt As DataTable = GetHotkeyItems()
@@ -195,6 +195,8 @@ Public Class frmMain
                     End If
                     If arrItem(2) = str1 Then
                         arrItem(7) = AddAtomRegisterHotkey(arrItem(1), arrItem(8))
+                    Else
+                        arrItem(7) = GlobalAddAtom(Guid.NewGuid.ToString)
                     End If
                     WriteNodeToTreeAdv(arrItem)
                 Catch ex As Exception
@@ -573,13 +575,14 @@ Public Class frmMain
             If ChangedTitle OrElse ChangedHotkey Then
                 selNode.Text = tbxTitle.Text
                 selNode.Cells(1).Text = tbxHotkey.Text
-                ' Only enabled items are re-registered, and the ID stays the same. newKeyCode is
-                ' whatever the last capture in tbHotkey_MouseClick left there.
+                ' The new key code is kept for every item; only enabled items are re-registered, and
+                ' the ID stays the same. newKeyCode is whatever the last capture in
+                ' tbHotkey_MouseClick left there.
+                If ChangedHotkey = True Then selNode.Cells(8).Text = newKeyCode
                 If ChangedHotkey = True AndAlso selNode.Cells(2).Text = str1 Then
                     Dim HotkeyID As Integer = Convert.ToInt32(selNode.Cells(7).Text)
                     UnregisterHotKey(Me.Handle, HotkeyID)
                     Application.DoEvents()
-                    selNode.Cells(8).Text = newKeyCode
                     Dim ModifierKey As Integer = GetModifiers(selNode.Cells(1).Text)
                     RegisterHotKey(Me.Handle, HotkeyID, ModifierKey, CInt(newKeyCode))
                 End If
