@@ -47,6 +47,7 @@ Public Class FavoritesCheckerTests
         Invoke(f, "SetDPIScale")
         Control.CheckForIllegalCrossThreadCalls = False
         f.sbToggle.Tag = "Expand"
+        Edge(f).DeepSort = True
         Invoke(f, "IniEdgeJosnBookmarks")
         Invoke(f, "InitChromeJosnBookmarks")
         f.GetType().GetField("initFinished", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, True)
@@ -145,22 +146,46 @@ Public Class FavoritesCheckerTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' bookmark_bar: links l0 to l9 and folder Dev (a, b) at index 10; other: links d, e, f. The
+    ''' first Delete takes an entry before index 10 and one inside Dev, which then moves to [9];
+    ''' the second one runs on the tree sorted by name, descending (two header clicks), and takes
+    ''' two links of Other and the folder Dev with its unchecked link b.
+    ''' </summary>
     <Fact>
     Public Sub DeleteRewritesFileWithoutCheckedSiblings()
-        WriteBookmarks("http://a.example/", "http://b.example/")
-        Dim tree As New AdvTree
-        Dim bookmarks As New JsonBookmarks(edgeFile, tree)
-        bookmarks.GetBookmarks()
-        ' Two neighbours in one folder: the second one's path shifts when the first is removed.
-        tree.Nodes(0).Nodes(0).Nodes(0).Checked = True
-        tree.Nodes(0).Nodes(0).Nodes(1).Checked = True
+        Directory.CreateDirectory(Path.GetDirectoryName(edgeFile))
+        File.WriteAllText(edgeFile, "{""roots"":{""bookmark_bar"":{""name"":""Bar"",""children"":[" &
+            String.Join(",", Enumerable.Range(0, 10).Select(Function(i) Link(20 + i, "l" & i, "http://l" & i & ".example/"))) &
+            ",{""id"":""10"",""name"":""Dev"",""date_added"":""0"",""date_modified"":""0"",""guid"":""f"",""type"":""folder"",""children"":[" & Link(1, "a", "http://a.example/") & "," & Link(2, "b", "http://b.example/") & "]}]}," &
+            """other"":{""name"":""Other"",""children"":[" & Link(4, "d", "http://d.example/") & "," & Link(5, "e", "http://e.example/") & "," & Link(6, "f", "http://f.example/") & "]}},""sync_metadata"":""x""}")
+        Dim f = OpenBehindGate()
+        Dim bookmarks = CType(Field(f, "o_EdgeJsonBookmarks"), JsonBookmarks)
+        Dim tree As AdvTree = Edge(f)
+        Dim check = Sub(names() As String)
+                        For Each n As Node In Links(tree).Concat(tree.Nodes.Cast(Of Node).SelectMany(Function(r) r.Nodes.Cast(Of Node))).Where(Function(l) names.Contains(l.Text))
+                            n.Checked = True
+                        Next
+                    End Sub
+        Dim saved = Function() Text.RegularExpressions.Regex.Matches(File.ReadAllText(edgeFile), "http://(\w+)\.example").Cast(Of Text.RegularExpressions.Match).Select(Function(m) m.Groups(1).Value)
+        check({"l0", "a"})
         bookmarks.RemoveCheckedItems()
-        Assert.Equal(0, tree.Nodes(0).Nodes(0).Nodes.Count)
-        Dim saved As String = File.ReadAllText(edgeFile)
-        Assert.DoesNotContain("a.example", saved)
-        Assert.DoesNotContain("b.example", saved)
-        Assert.Contains("c.example", saved)
-        Assert.DoesNotContain("sync_metadata", saved)
+        Assert.Equal({"l1", "l2", "l3", "l4", "l5", "l6", "l7", "l8", "l9", "b", "d", "e", "f"}, saved())
+
+        For Each click In {1, 2}
+            Invoke(tree, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 2, 0))
+        Next
+        Using image As New Bitmap(600, 400), g As Graphics = Graphics.FromImage(image)
+            Invoke(tree, "OnPaint", New PaintEventArgs(g, New Rectangle(0, 0, 600, 400)))
+        End Using
+        Assert.Equal({"f", "e", "d"}, tree.Nodes.Cast(Of Node).Single(Function(r) r.Text = "Other").Nodes.Cast(Of Node).Select(Function(n) n.Text))
+        check({"d", "e", "Dev"})
+        bookmarks.RemoveCheckedItems()
+        Dim kept = {"l1", "l2", "l3", "l4", "l5", "l6", "l7", "l8", "l9", "f"}
+        Assert.Equal(kept, saved())
+        Assert.DoesNotContain("sync_metadata", File.ReadAllText(edgeFile))
+        Assert.Equal(kept, CType(Field(f, "listCheckedNodesEdge"), List(Of Node)).Select(Function(n) n.Text))
+        f.Dispose()
     End Sub
 
     <Fact>
@@ -206,6 +231,7 @@ Public Class FavoritesCheckerTests
         Module_Options.FCThreadNumber = 3
         Dim o As New frmOptions
         o.Show()
+        Assert.Equal({"Options", "&Default", "OK", "Cancel", "Timeout:", "seconds", "Threads:"}, {o.Text, o.btnXDefault.Text, o.btnXOK.Text, o.btnXCancel.Text, o.lblTimeout.Text, o.lblSeconds.Text, o.lblThreadNum.Text})
         Assert.Equal(10D, o.nudTimeOut.Value)
         o.nudThreadNumber.Value = 7
         Invoke(o, "btnXCancel_Click", Nothing, EventArgs.Empty)

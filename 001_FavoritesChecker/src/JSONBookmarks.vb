@@ -5,8 +5,8 @@ Imports Newtonsoft.Json.Linq
 Imports W11MPCL
 
 ''' <summary>
-''' Mirrors the file's two roots into the tree; each node's Tag holds the JSON path used to delete
-''' it.
+''' Mirrors the file's two roots into the tree; each entry node's Tag holds the JSON token used to
+''' delete it.
 ''' </summary>
 Public Class JsonBookmarks
     Private bookmarkPath As String
@@ -102,10 +102,10 @@ Public Class JsonBookmarks
                 ' Only entries carrying date_modified are treated as folders and recursed; others
                 ' with a name become links.
                 If HasChi(childToken, "date_modified") Then
-                    cnode = CreateNode(childToken("id").ToString(), childToken("name").ToString(), childToken("date_added").ToString(), childToken("guid").ToString(), childToken("type").ToString(), , childToken("date_modified").ToString, childToken.Path)
+                    cnode = CreateNode(childToken("id").ToString(), childToken("name").ToString(), childToken("date_added").ToString(), childToken("guid").ToString(), childToken("type").ToString(), , childToken("date_modified").ToString, childToken)
                     GetBookmarkChildren(cnode, childToken("children"), rootName)
                 ElseIf HasChi(childToken, "name") Then
-                    cnode = CreateNode(childToken("id").ToString(), childToken("name").ToString(), childToken("date_added").ToString(), childToken("guid").ToString(), childToken("type").ToString(), childToken("url").ToString(), , childToken.Path)
+                    cnode = CreateNode(childToken("id").ToString(), childToken("name").ToString(), childToken("date_added").ToString(), childToken("guid").ToString(), childToken("type").ToString(), childToken("url").ToString(), , childToken)
                     ' The list collects link nodes only, never folders.
                     listCheckedNodesEdgeChrome.Add(cnode)
                 End If
@@ -115,7 +115,7 @@ Public Class JsonBookmarks
         End If
     End Sub
 
-    Private Function CreateNode(ByVal id As String, ByVal name As String, ByVal dateadded As String, ByVal guidText As String, ByVal nodeType As String, Optional ByVal url As String = "", Optional ByVal datemodified As String = "", Optional tokenPath As String = "") As Node
+    Private Function CreateNode(ByVal id As String, ByVal name As String, ByVal dateadded As String, ByVal guidText As String, ByVal nodeType As String, Optional ByVal url As String = "", Optional ByVal datemodified As String = "", Optional token As JToken = Nothing) As Node
         If id Is Nothing AndAlso nodeType Is Nothing Then Return Nothing
         Dim newNode = New Node(name) With {.CheckBoxVisible = True}
         DPI.SetAdvTreeNodeHeight(newNode)
@@ -127,8 +127,8 @@ Public Class JsonBookmarks
         Dim cellID = newNode.Cells.Add(New Cell(id))
         Dim cellLocked = newNode.Cells.Add(New Cell(""))
         newNode.Cells.Add(New Cell(""))
-        ' The token path lets RemoveCheckedItems find this entry again with SelectToken.
-        newNode.Tag = tokenPath
+        ' The token lets RemoveCheckedItems remove this entry, wherever the tree has moved the node.
+        newNode.Tag = token
 
         Return newNode
     End Function
@@ -154,17 +154,12 @@ Public Class JsonBookmarks
                 Dim pnode As DevComponents.AdvTree.Node = checkedNode.Parent
                 ' A checked node with no parent ends the whole method before anything is saved.
                 If pnode Is Nothing Then Return
-                ' The JSON token is removed first, while the Tag path still points at it.
-                o_JObject.SelectToken(CStr(checkedNode.Tag)).Remove()
-                Dim index = checkedNode.Index
+                CType(checkedNode.Tag, JToken).Remove()
                 checkedNode.Remove()
-                ' Removing an array item shifts its later siblings down by one, so their paths are
-                ' rewritten from the freed index.
-                If index < pnode.Nodes.Count Then
-                    UpdateTags(pnode.Nodes(index), "")
-                End If
             End If
         Loop
+        ' Removed links, also those inside a removed folder, leave the Start Check list.
+        listCheckedNodesEdgeChrome.RemoveAll(Function(n) n.TreeControl Is Nothing)
         AdvTreeControl.Update()
         SaveBookmark()
     End Sub
@@ -190,28 +185,6 @@ Public Class JsonBookmarks
                 ' would throw.
                 Children.Remove(childItem)
                 Return
-            End If
-        Next
-    End Sub
-
-    Private Sub UpdateTags(startNode As DevComponents.AdvTree.Node, Optional replace As String = "")
-        Dim pnode As DevComponents.AdvTree.Node = startNode.Parent
-        Dim rep As String
-        ' Walks from startNode to the last sibling; descendants get the rewritten parent path as
-        ' their prefix.
-        For i = pnode.Nodes.IndexOf(startNode) To pnode.Nodes.Count - 1
-            Dim cnode = pnode.Nodes.Item(i)
-            If replace = "" Then
-                cnode.Tag = cnode.Tag.ToString.Substring(0, cnode.Tag.ToString.LastIndexOf("[") + 1) & cnode.Index.ToString() & "]"
-                rep = CStr(cnode.Tag)
-            Else
-                cnode.Tag = replace & cnode.Tag.ToString.Substring(replace.Length)
-                rep = replace
-            End If
-            If cnode.HasChildNodes Then
-                For Each ccnode As DevComponents.AdvTree.Node In cnode.Nodes
-                    UpdateTags(ccnode, rep)
-                Next
             End If
         Next
     End Sub
