@@ -192,7 +192,7 @@ Public Class frmMain
     Private Sub frmMain_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         If initFinished Then
             ' With MinToTray on, minimizing hides the form into the tray. ShowInTaskbar re-creates the
-            ' window, so it is set before Hide, and at the position the window has now.
+            ' window, so it is set before Hide; a Manual start position keeps the new window in place.
             If MinToTray AndAlso WindowState = FormWindowState.Minimized Then
                 NotifyIcon1.Visible = True
                 StartPosition = FormStartPosition.Manual
