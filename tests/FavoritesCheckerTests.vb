@@ -44,6 +44,8 @@ Public Class FavoritesCheckerTests
     Private Shared Function OpenBehindGate() As frmMain
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", dataHome)
         Dim f As New frmMain
+        ' The program's window has its handle before any check runs.
+        f.Handle.ToString()
         Invoke(f, "SetDPIScale")
         Control.CheckForIllegalCrossThreadCalls = False
         f.sbToggle.Tag = "Expand"
@@ -109,6 +111,9 @@ Public Class FavoritesCheckerTests
             ' Only the two local links are checked; the example.com ones stay out of the run.
             Dim edgeList As List(Of Node) = CType(Field(f, "listCheckedNodesEdge"), List(Of Node))
             edgeList.RemoveAll(Function(n) Not n.Cells(1).Text.Contains("127.0.0.1"))
+            ' Every check mark the run sets, and so the status update it raises, is on this thread.
+            Dim checkThreads As New List(Of Integer)
+            AddHandler Edge(f).AfterCheck, Sub(s, e) checkThreads.Add(Threading.Thread.CurrentThread.ManagedThreadId)
             Invoke(f, "btnXStartCheck_Click", Nothing, EventArgs.Empty)
             Dim until As Date = Now.AddSeconds(30)
             Do While f.btnxStartCheck.Tag.ToString <> "Start" AndAlso Now < until
@@ -120,6 +125,7 @@ Public Class FavoritesCheckerTests
             Assert.True(nodes(1).Checked)
             Assert.StartsWith("404", nodes(1).Cells(7).Text)
             Assert.EndsWith(" 1.", f.liStatus.Text)
+            Assert.Equal({Threading.Thread.CurrentThread.ManagedThreadId}, checkThreads.Distinct())
 
             ' Pause during a slow first request: the second link is never requested.
             nodes(0).Cells(1).Text = "http://127.0.0.1:" & port & "/slow"

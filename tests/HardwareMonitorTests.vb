@@ -97,6 +97,7 @@ Public Class HardwareMonitorTests
         File.WriteAllText(Path.Combine(chip, "name"), "k10temp")
         File.WriteAllText(Path.Combine(chip, "temp1_label"), "Tctl")
         File.WriteAllText(Path.Combine(chip, "temp1_input"), "91000")
+        File.WriteAllText(Path.Combine(chip, "temp2_input"), "40000")
         OpenHardwareMonitor.Hardware.Computer.SysPath = sys
         Try
             Dim f = OpenBehindGate()
@@ -106,9 +107,20 @@ Public Class HardwareMonitorTests
             Module_Config.PlayWarningSound = False
             ' As on the program's UI thread, the awaited toast resumes on this thread's messages.
             Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
+            File.WriteAllText(Path.Combine(chip, "temp2_input"), "45000")
             Invoke(f, "Timer1_Tick", Nothing, EventArgs.Empty)
             Dim toast As Form = Application.OpenForms.Cast(Of Form).Single(Function(t) t.Text = Module_Main.appTitle)
             Assert.Contains("<Tctl> Temperature: 91°C !", toast.Controls(0).Controls.Cast(Of Control).Select(Function(c) c.Text))
+            Assert.False(f.Timer1.Enabled)
+            ' Options opened and closed while the tick waits on its toast leaves the timer to the tick.
+            Dim closer As New Timer With {.Interval = 100, .Enabled = True}
+            AddHandler closer.Tick, Sub()
+                                        Dim opts = Application.OpenForms.OfType(Of frmOptions).FirstOrDefault
+                                        If opts Is Nothing Then Return
+                                        closer.Dispose()
+                                        opts.Close()
+                                    End Sub
+            Invoke(f, "btnXOptions_Click", Nothing, EventArgs.Empty)
             Assert.False(f.Timer1.Enabled)
             Dim until As Date = Now.AddSeconds(15)
             Do While Not toast.IsDisposed AndAlso Now < until
@@ -117,6 +129,8 @@ Public Class HardwareMonitorTests
             Loop
             Assert.True(toast.IsDisposed)
             Assert.True(f.Timer1.Enabled)
+            ' The sensor after the hot one is refreshed in the same tick.
+            Assert.Equal("45.0 °C", Tree(f).FindNodeByDataKey("/cpu/0/temperature/1").Cells(1).Text)
             f.Dispose()
         Finally
             Module_Config.AlarmWhenTemperatureHigh = False

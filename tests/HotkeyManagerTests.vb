@@ -276,6 +276,18 @@ Public Class HotkeyManagerTests
         Invoke(f, "biEnable_Click", Nothing, EventArgs.Empty)
         Assert.True(Registered(2, Keys.F12))
         Assert.False(Registered(6, Keys.F5) OrElse Registered(2, Keys.F5))
+
+        ' A combination another program holds: the item is shown and kept as disabled.
+        NativeMethods.RegisterHotKey(New IntPtr(1), 1, 2, Keys.F11)
+        PressKeys(Keys.F11 Or Keys.Control)
+        Invoke(f, "tbHotkey_MouseClick", f.tbxHotkey, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Invoke(f, "btnXSave_Click", Nothing, EventArgs.Empty)
+        NativeMethods.UnregisterHotKey(New IntPtr(1), 1)
+        Assert.False(Registered(2, Keys.F12))
+        Assert.Equal("Disabled", f.atHotkey.Nodes(0).Cells(2).Text)
+        Assert.Equal("Disabled", GetHotkeyItems().Rows(0)("ItemStatus"))
+        Invoke(f, "biEnable_Click", Nothing, EventArgs.Empty)
+        Assert.True(Registered(2, Keys.F11))
         f.Close()
     End Sub
 

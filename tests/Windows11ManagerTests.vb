@@ -138,9 +138,12 @@ Public Class Windows11ManagerTests
         Assert.True(f.btnXEnableDiskWriteProtecion.Enabled AndAlso f.btnXRestoreDiskWriteProtection.Enabled)
 
         ' The disk is bootable, so each click also shows the warning toast, a form owned by f.
+        ' diskpart can't start here, so each click also shows that error.
+        Answer(DialogResult.OK)
         Click(f, "btnXEnableDiskWriteProtecion_Click")
         Assert.Equal({"select disk 7", "attributes disk set readonly"}, File.ReadAllLines(script))
         Assert.Single(f.OwnedForms)
+        Answer(DialogResult.OK)
         Click(f, "btnXRestore_Click")
         Assert.Equal({"select disk 7", "attributes disk clear readonly"}, File.ReadAllLines(script))
         Assert.Equal(2, f.OwnedForms.Length)

@@ -23,8 +23,8 @@ Public Class JsonBookmarks
     End Sub
 
     ''' <summary>
-    ''' Any read, parse or lookup failure ends loading silently, so the tree can be left empty or
-    ''' half filled.
+    ''' Any read, parse or lookup failure ends loading with its message, so the tree can be left
+    ''' empty or half filled; the tree's update is ended either way.
     ''' </summary>
     Public Sub GetBookmarks()
         Try
@@ -34,6 +34,8 @@ Public Class JsonBookmarks
             GetAllBookmarks()
             AdvTreeControl.ExpandAll()
         Catch ex As Exception
+            AdvTreeControl.EndUpdate()
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

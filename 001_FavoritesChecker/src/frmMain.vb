@@ -90,8 +90,8 @@ Public Class frmMain
 
         SetDPIScale()
 
-        ' Worker threads in CheckFavoritesAsync write node cells and the progress bar directly, so
-        ' this check is turned off to keep those writes from throwing in the debugger.
+        ' Cross-thread checks stay off; the workers in CheckFavoritesAsync hand their node cell and
+        ' progress bar writes to the UI thread through Invoke.
         Control.CheckForIllegalCrossThreadCalls = False
 
         ' Lets the OS choose the TLS version for System.Net connections.
@@ -308,7 +308,7 @@ Public Class frmMain
                                    ThreadPool.GetMinThreads(minWorkerThreads, minCompletionPortThreads)
                                    ' The pool adds threads slowly once it is past its minimum, so
                                    ' the minimum is raised by threadNumber to let all workers
-                                   ' start at once.
+                                   ' start at once, and set back when the run ends or is paused.
                                    ThreadPool.SetMinThreads(minWorkerThreads + threadNumber, minCompletionPortThreads + threadNumber)
 
                                    Dim parallelOptions As ParallelOptions = New ParallelOptions With {
@@ -316,42 +316,57 @@ Public Class frmMain
                                         .MaxDegreeOfParallelism = threadNumber
                                    }
 
-                                   Parallel.ForEach(Nodes, parallelOptions,
-                                                    Sub(node)
-                                                        Try
-                                                            ' The in-progress text shows before the request,
-                                                            ' which can block for up to timeout.
-                                                            node.Cells(ReponseColumnIndex).Text = str4 & "..."
-                                                            Dim url As String = node.Cells(1).Text
-                                                            Dim response As String = InternetConnectionCheck.IsURLAccessible(url, timeout)
-                                                            node.Cells(ReponseColumnIndex).Text = response
-                                                            ' Only a response equal to this decoded reference
-                                                            ' string records the IP and leaves the node
-                                                            ' unchecked. Every other response styles the node as
-                                                            ' critical and checks it, so Delete will remove it.
-                                                            If response = ResourceData.StringDecoder.ReadEncodedString(118) Then
-                                                                Dim ip As String = HostNameToIP(URLToHostName(url))
-                                                                node.Cells(IPColumnIndex).Text = ip
-                                                                node.Checked = False
-                                                            Else
-                                                                SetNodeAsCriticalElementStyle(node)
-                                                                node.Checked = True
-                                                            End If
-                                                        Catch ex As Exception
-                                                        End Try
+                                   Try
+                                       Parallel.ForEach(Nodes, parallelOptions,
+                                                        Sub(node)
+                                                            ' Controls are written on the UI thread only; the
+                                                            ' request runs on this worker.
+                                                            Try
+                                                                ' The in-progress text shows before the request,
+                                                                ' which can block for up to timeout.
+                                                                Invoke(Sub() node.Cells(ReponseColumnIndex).Text = str4 & "...")
+                                                                Dim url As String = node.Cells(1).Text
+                                                                Dim response As String = InternetConnectionCheck.IsURLAccessible(url, timeout)
+                                                                Invoke(Sub() node.Cells(ReponseColumnIndex).Text = response)
+                                                                ' Only a response equal to this decoded reference
+                                                                ' string records the IP and leaves the node
+                                                                ' unchecked. Every other response styles the node as
+                                                                ' critical and checks it, so Delete will remove it.
+                                                                If response = ResourceData.StringDecoder.ReadEncodedString(118) Then
+                                                                    Dim ip As String = HostNameToIP(URLToHostName(url))
+                                                                    Invoke(Sub()
+                                                                               node.Cells(IPColumnIndex).Text = ip
+                                                                               node.Checked = False
+                                                                           End Sub)
+                                                                Else
+                                                                    Invoke(Sub()
+                                                                               SetNodeAsCriticalElementStyle(node)
+                                                                               node.Checked = True
+                                                                           End Sub)
+                                                                End If
+                                                            Catch ex As Exception
+                                                            End Try
 
-                                                        ' Interlocked keeps the count exact when several
-                                                        ' workers finish together.
-                                                        Interlocked.Increment(progressValue)
-                                                        pbiStatus.Value = progressValue
-                                                        ' Shows done/total, e.g. 42 of 300 nodes gives
-                                                        ' "42/300".
-                                                        pbiStatus.Text = progressValue.ToString & "/" & Nodes.Count().ToString
-                                                        Application.DoEvents()
-                                                    End Sub)
+                                                            Invoke(Sub()
+                                                                       ' A paused run's late workers leave the count
+                                                                       ' and the bar to the next run.
+                                                                       If CancellationToken.IsCancellationRequested Then Exit Sub
+                                                                       ' Interlocked keeps the count exact when several
+                                                                       ' workers finish together.
+                                                                       Interlocked.Increment(progressValue)
+                                                                       pbiStatus.Value = progressValue
+                                                                       ' Shows done/total, e.g. 42 of 300 nodes gives
+                                                                       ' "42/300".
+                                                                       pbiStatus.Text = progressValue.ToString & "/" & Nodes.Count().ToString
+                                                                   End Sub)
+                                                            Application.DoEvents()
+                                                        End Sub)
 
-                                   ' Reached after every node has been processed.
-                                   CheckStopped()
+                                       ' Reached after every node has been processed.
+                                       Invoke(Sub() CheckStopped())
+                                   Finally
+                                       ThreadPool.SetMinThreads(minWorkerThreads, minCompletionPortThreads)
+                                   End Try
                                End Sub)
     End Sub
 

@@ -70,7 +70,7 @@ Public Class frmOptions
 
         ' This only resets the controls. Nothing is stored until OK is pressed.
         nudThreadNumber.Value = 5
-        nudTimeOut.Value = 5
+        nudTimeOut.Value = 30
 
     End Sub
 End Class

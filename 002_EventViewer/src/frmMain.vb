@@ -250,8 +250,10 @@ Public Class frmMain
                 ListEventInfo.Add(myEventInfo)
             Catch ex As Exception
             End Try
+            eventRecord.Dispose()
             eventRecord = eventLogReader.ReadEvent()
         End While
+        eventLogReader.Dispose()
         Return ListEventInfo
     End Function
 

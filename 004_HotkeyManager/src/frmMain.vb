@@ -79,7 +79,7 @@ Public Class frmMain
 #Region "From Event"
     Private Sub frmMain_Load(sender As Object, e As EventArgs) Handles Me.Load
         MultiLanguage()
-        Me.Text = appTitle & " (" & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor
+        Me.Text = appTitle & " (" & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & ")"
 
         ' Each failed check ends the process at once, before any hotkey is registered.
         If DetectWindowsVersion.WindowsVersionOK = False Then
@@ -363,7 +363,7 @@ Public Class frmMain
                 Dim IconPath As String = Environment.GetFolderPath(Environment.SpecialFolder.Windows) & "\System32\SHELL32.dll"
                 ' Windows apps are started through explorer.exe with a shell:AppsFolder argument
                 ' built from the second field, and use icon 0 of SHELL32.dll.
-                Dim FilePath As String = Environment.SystemDirectory & "\explorer.exe"
+                Dim FilePath As String = Environment.GetFolderPath(Environment.SpecialFolder.Windows) & "\explorer.exe"
                 Dim Arg As String = "shell:AppsFolder\" & MyParams(1)
                 Dim IconIndex As String = "0"
                 AddDataToAdvTree(DisplayName, FilePath, IconPath, IconIndex, Arg)
@@ -584,7 +584,13 @@ Public Class frmMain
                     UnregisterHotKey(Me.Handle, HotkeyID)
                     Application.DoEvents()
                     Dim ModifierKey As Integer = GetModifiers(selNode.Cells(1).Text)
-                    RegisterHotKey(Me.Handle, HotkeyID, ModifierKey, CInt(newKeyCode))
+                    ' The old combination is already released, so an item whose new one is
+                    ' refused is shown and saved as disabled.
+                    If RegisterHotKey(Me.Handle, HotkeyID, ModifierKey, CInt(newKeyCode)) = False Then
+                        selNode.Cells(2).Text = str2
+                        SetAdvTree.SetNodeAsDisabledElementStyle(selNode)
+                        SetControlStatus()
+                    End If
                 End If
                 WriteHotkeyItemsToRegistry()
             End If
@@ -612,8 +618,8 @@ Public Class frmMain
 #Region "Registering Hotkey"
     ''' <summary>
     ''' Each hotkey gets a new global atom named by a fresh GUID, so its ID is unique in the
-    ''' session. The atom is the hotkey ID and is released in FullRemoveHotkey. Returns 0 when
-    ''' either the atom or the registration fails.
+    ''' session. The atom is the hotkey ID and is released in FullRemoveHotkey, or at once when the
+    ''' registration fails. Returns 0 when either the atom or the registration fails.
     ''' </summary>
     Private Function AddAtomRegisterHotkey(Hotkeys As String, KeyCode As Integer) As Integer
         Try
@@ -625,6 +631,7 @@ Public Class frmMain
                 If RegisterHotKey(Me.Handle, ItemID, ModifierKey, KeyCode) <> False Then
                     Return ItemID
                 End If
+                GlobalDeleteAtom(ItemID)
             End If
         Catch ex As Exception
         End Try

@@ -222,6 +222,7 @@ Public Class frmMain
     ''' </summary>
     Private Sub frmMain_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         NotifyIcon1.Visible = False
+        thisComputer.Close()
         Application.Exit()
         Application.DoEvents()
         End
@@ -603,6 +604,7 @@ Public Class frmMain
         Timer1.Enabled = False
         atHardwareMonitor.BeginUpdate()
         Call GetNewSensorValue()
+        Dim toastShown As Boolean = False
 
         For Each sensorPair As KeyValuePair(Of String, ArrayList) In dicSensorValues
             Dim SensorValues As ArrayList = sensorPair.Value
@@ -622,7 +624,7 @@ Public Class frmMain
                     ' A temperature is recognised only by the "°C" unit that AddSensor put into
                     ' its format, so changing that format string also turns off the alarm.
                     If thisSensorNode.Cells(2).Text.Contains("°C") Then
-                        If SensorValues(0) >= AlarmTemperatureCEL_1 Then
+                        If SensorValues(0) >= AlarmTemperatureCEL_1 AndAlso Not toastShown Then
                             Dim strHardwareName As String = thisSensorNode.Cells(3).Text
                             Dim HardwareName As String = str35 'Hardware
 
@@ -642,9 +644,9 @@ Public Class frmMain
 
                             ' The tree stays inside BeginUpdate until this call completes.
                             Await ShowToastAsync(Application.ExecutablePath, appTitle, Message, 0, PlayWarningSound, 10000)
-                            ' At most one toast is raised per tick. Sensors after this one keep
-                            ' last tick's text until the next tick.
-                            Exit For
+                            ' At most one toast is raised per tick. Sensors after this one are
+                            ' refreshed once it has closed.
+                            toastShown = True
                         End If
                     End If
                 End If
@@ -658,11 +660,13 @@ Public Class frmMain
     End Sub
 
     Private Sub btnXOptions_Click(sender As Object, e As EventArgs) Handles btnXOptions.Click
-        ' No ticks run while the modal options dialog is open.
+        ' No ticks run while the modal options dialog is open. A tick that is running restarts the
+        ' timer itself when it ends.
+        Dim timerWasEnabled As Boolean = Timer1.Enabled
         Timer1.Enabled = False
         Dim OptionForm As New frmOptions()
         OptionForm.ShowDialog()
-        Timer1.Enabled = True
+        Timer1.Enabled = timerWasEnabled
     End Sub
 
     Private Sub btnXClose_Click(sender As Object, e As EventArgs) Handles btnXClose.Click

@@ -300,6 +300,7 @@ Partial Public Class frmSecurityDeviceProgram
             ' The process must finish and the system must settle before the volume list is queried
             ' again. Otherwise the refresh can still show the old letter.
             myprocess.WaitForExit()
+            myprocess.Close()
             Thread.Sleep(500)
             Call GetVolumes()
             ShowHelpTip.ToastNotification(Me, str13, 3000, eToastPosition.MiddleCenter)
@@ -341,6 +342,7 @@ Partial Public Class frmSecurityDeviceProgram
             End With
             Dim isStarted As Boolean = myprocess.Start()
             myprocess.WaitForExit()
+            myprocess.Close()
             Thread.Sleep(500)
             Call GetVolumes()
             epUnmountPartition.Visible = False

@@ -65,12 +65,12 @@ Partial Public Class frmSecurityDeviceProgram
             If DiskReadOnly = True Then
                 ' Exit Try skips starting diskpart when the script file could not be written.
                 If CreateReadonlyScript(DiskID) = False Then Exit Try
-                objProcess.StartInfo.Arguments = " /s " & diskReadOnlyFileName & Chr(34)
+                objProcess.StartInfo.Arguments = " /s " & Chr(34) & diskReadOnlyFileName & Chr(34)
             Else
                 ' A tag that is not numeric makes this conversion throw, which is caught below, so
                 ' diskpart is not run.
                 If CreateRestoreScript(CType(DiskID, Integer)) = False Then Exit Try
-                objProcess.StartInfo.Arguments = " /s " & diskRestoreFileName & Chr(34)
+                objProcess.StartInfo.Arguments = " /s " & Chr(34) & diskRestoreFileName & Chr(34)
             End If
             Dim intl As Boolean = objProcess.Start
             objProcess.WaitForExit()
@@ -82,6 +82,7 @@ Partial Public Class frmSecurityDeviceProgram
             outPut.Close()
             objProcess.Close()
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
         W11MPCL.FormSetting.WaitCursor(False, Me, Nothing)
     End Sub

@@ -18,11 +18,19 @@ Namespace Global.System.Diagnostics.Eventing.Reader
     ''' Hands out the entries of the queried log one at a time, oldest first; Nothing after the last.
     ''' </summary>
     Public Class EventLogReader
+        Implements IDisposable
+
+        Private ReadOnly log As EventLog
         Private ReadOnly entries As EventLogEntryCollection
         Private position As Integer
 
         Public Sub New(eventQuery As EventLogQuery)
-            entries = New EventLog(eventQuery.Path).Entries
+            log = New EventLog(eventQuery.Path)
+            entries = log.Entries
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            log.Dispose()
         End Sub
 
         Public Function ReadEvent() As EventRecord
@@ -33,10 +41,18 @@ Namespace Global.System.Diagnostics.Eventing.Reader
     End Class
 
     Public Class EventRecord
+        Implements IDisposable
+
         Private ReadOnly entry As EventLogEntry
 
         Friend Sub New(entry As EventLogEntry)
             Me.entry = entry
+        End Sub
+
+        ''' <summary>
+        ''' A record read from Mono's store holds no handle of its own.
+        ''' </summary>
+        Public Sub Dispose() Implements IDisposable.Dispose
         End Sub
 
         ''' <summary>

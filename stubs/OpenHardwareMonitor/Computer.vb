@@ -37,6 +37,13 @@ Namespace OpenHardwareMonitor.Hardware
             End Get
         End Property
 
+        ''' <summary>
+        ''' Forgets the devices found by Open; reading /proc and /sys holds no driver or handle.
+        ''' </summary>
+        Public Sub Close()
+            found.Clear()
+        End Sub
+
         Public Sub Open()
             found.Clear()
             Dim board As New Hardware("/mainboard", (ReadText(SysPath & "/class/dmi/id/board_vendor") & " " & ReadText(SysPath & "/class/dmi/id/board_name")).Trim, HardwareType.Mainboard)
