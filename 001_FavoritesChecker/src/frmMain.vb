@@ -351,8 +351,8 @@ Public Class frmMain
                                                                        ' A paused run's late workers leave the count
                                                                        ' and the bar to the next run.
                                                                        If CancellationToken.IsCancellationRequested Then Exit Sub
-                                                                       ' Interlocked keeps the count exact when several
-                                                                       ' workers finish together.
+                                                                       ' Each worker's finish is counted here, on the UI
+                                                                       ' thread, one at a time.
                                                                        Interlocked.Increment(progressValue)
                                                                        pbiStatus.Value = progressValue
                                                                        ' Shows done/total, e.g. 42 of 300 nodes gives
