@@ -50,8 +50,8 @@ Public Class FavoritesCheckerTests
         Control.CheckForIllegalCrossThreadCalls = False
         f.sbToggle.Tag = "Expand"
         Edge(f).DeepSort = True
-        Invoke(f, "IniEdgeJosnBookmarks")
-        Invoke(f, "InitChromeJosnBookmarks")
+        Invoke(f, "InitEdgeJsonBookmarks")
+        Invoke(f, "InitChromeJsonBookmarks")
         f.GetType().GetField("initFinished", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, True)
         Invoke(f, "SuperTabControl1_SelectedTabChanged", Nothing, Nothing)
         Invoke(f, "StopCheck")

@@ -17,9 +17,9 @@ Public Class JsonBookmarks
     Private nameOther As String
     Public listCheckedNodesEdgeChrome As New List(Of Node)
 
-    Public Sub New(BookmarkFile As String, AdvTreeName As DevComponents.AdvTree.AdvTree)
+    Public Sub New(BookmarkFile As String, BookmarkTree As DevComponents.AdvTree.AdvTree)
         Me.bookmarkPath = BookmarkFile
-        Me.AdvTreeControl = AdvTreeName
+        Me.AdvTreeControl = BookmarkTree
     End Sub
 
     ''' <summary>
@@ -56,15 +56,15 @@ Public Class JsonBookmarks
             ' Blank cells keep root rows aligned with bookmark rows; roots get no checkbox, so
             ' they are never checked.
             rootNode.Cells.Add(New Cell(""))
-            Dim cellLocked = rootNode.Cells.Add(New Cell(""))
-            Dim cellVisited = rootNode.Cells.Add(New Cell(""))
-            Dim cellLastVisited = rootNode.Cells.Add(New Cell(""))
-            Dim cellDeleted = rootNode.Cells.Add(New Cell(""))
             rootNode.Cells.Add(New Cell(""))
-            Dim cellType = rootNode.Cells.Add(New Cell(""))
+            rootNode.Cells.Add(New Cell(""))
+            rootNode.Cells.Add(New Cell(""))
+            rootNode.Cells.Add(New Cell(""))
+            rootNode.Cells.Add(New Cell(""))
+            rootNode.Cells.Add(New Cell(""))
             DPI.SetAdvTreeNodeHeight(rootNode)
 
-            Dim index = AdvTreeControl.Nodes.Add(rootNode)
+            AdvTreeControl.Nodes.Add(rootNode)
 
             GetBookmarkChildren(rootNode, , "bookmark_bar")
         End If
@@ -72,16 +72,16 @@ Public Class JsonBookmarks
         If nameOther <> "" Then
             Dim rootNode = New Node(nameOther)
             rootNode.Tag = o_JObject("roots")("other").Path
-            Dim cellID = rootNode.Cells.Add(New Cell(""))
-            Dim cellName = rootNode.Cells.Add(New Cell(""))
-            Dim cellUrl = rootNode.Cells.Add(New Cell(""))
-            Dim cellDatetime = rootNode.Cells.Add(New Cell(""))
-            Dim cellFolder = rootNode.Cells.Add(New Cell(""))
-            Dim cellLocked = rootNode.Cells.Add(New Cell(""))
+            rootNode.Cells.Add(New Cell(""))
+            rootNode.Cells.Add(New Cell(""))
+            rootNode.Cells.Add(New Cell(""))
+            rootNode.Cells.Add(New Cell(""))
+            rootNode.Cells.Add(New Cell(""))
+            rootNode.Cells.Add(New Cell(""))
             rootNode.Cells.Add(New Cell(""))
             DPI.SetAdvTreeNodeHeight(rootNode)
 
-            Dim index = AdvTreeControl.Nodes.Add(rootNode)
+            AdvTreeControl.Nodes.Add(rootNode)
 
             GetBookmarkChildren(rootNode, , "other")
         End If
@@ -93,9 +93,9 @@ Public Class JsonBookmarks
         If jobject Is Nothing Then
             jobject = o_JObject("roots")(rootName)("children")
         End If
-        ' An array makes HasChi return False, so arrays fall through to the loop while objects
+        ' An array makes HasKey return False, so arrays fall through to the loop while objects
         ' descend into their children.
-        If HasChi(jobject, "children") Then
+        If HasKey(jobject, "children") Then
             GetBookmarkChildren(parentNode, jobject("children"), rootName)
         Else
             Dim cnode As Node
@@ -103,16 +103,16 @@ Public Class JsonBookmarks
                 cnode = Nothing
                 ' Only entries carrying date_modified are treated as folders and recursed; others
                 ' with a name become links.
-                If HasChi(childToken, "date_modified") Then
+                If HasKey(childToken, "date_modified") Then
                     cnode = CreateNode(childToken("id").ToString(), childToken("name").ToString(), childToken("date_added").ToString(), childToken("guid").ToString(), childToken("type").ToString(), , childToken("date_modified").ToString, childToken)
                     GetBookmarkChildren(cnode, childToken("children"), rootName)
-                ElseIf HasChi(childToken, "name") Then
+                ElseIf HasKey(childToken, "name") Then
                     cnode = CreateNode(childToken("id").ToString(), childToken("name").ToString(), childToken("date_added").ToString(), childToken("guid").ToString(), childToken("type").ToString(), childToken("url").ToString(), , childToken)
                     ' The list collects link nodes only, never folders.
                     listCheckedNodesEdgeChrome.Add(cnode)
                 End If
                 DPI.SetAdvTreeNodeHeight(cnode)
-                Dim index = parentNode.Nodes.Add(cnode)
+                parentNode.Nodes.Add(cnode)
             Next
         End If
     End Sub
@@ -121,13 +121,13 @@ Public Class JsonBookmarks
         If id Is Nothing AndAlso nodeType Is Nothing Then Return Nothing
         Dim newNode = New Node(name) With {.CheckBoxVisible = True}
         DPI.SetAdvTreeNodeHeight(newNode)
-        Dim cellUrl = newNode.Cells.Add(New Cell(url))
+        newNode.Cells.Add(New Cell(url))
         dateadded = ConvertDate(dateadded)
-        Dim cellDatetime = newNode.Cells.Add(New Cell(dateadded))
-        Dim cellFolder = newNode.Cells.Add(New Cell(nodeType))
+        newNode.Cells.Add(New Cell(dateadded))
+        newNode.Cells.Add(New Cell(nodeType))
         newNode.Cells.Add(New Cell(guidText))
-        Dim cellID = newNode.Cells.Add(New Cell(id))
-        Dim cellLocked = newNode.Cells.Add(New Cell(""))
+        newNode.Cells.Add(New Cell(id))
+        newNode.Cells.Add(New Cell(""))
         newNode.Cells.Add(New Cell(""))
         ' The token lets RemoveCheckedItems remove this entry, wherever the tree has moved the node.
         newNode.Tag = token
@@ -135,16 +135,16 @@ Public Class JsonBookmarks
         Return newNode
     End Function
 
-    Private Function HasChi(ByVal jtoken As JToken, Optional ByVal key As String = "children") As Boolean
-        Dim hasChildren = False
+    Private Function HasKey(ByVal jtoken As JToken, Optional ByVal key As String = "children") As Boolean
+        Dim keyFound = False
         Try
             ' A string key on a JArray or JValue throws; the catch turns that into False.
             If jtoken(key) IsNot Nothing Then
-                hasChildren = True
+                keyFound = True
             End If
         Catch ex As Exception
         End Try
-        Return hasChildren
+        Return keyFound
     End Function
 
     Public Sub RemoveCheckedItems()
@@ -168,7 +168,7 @@ Public Class JsonBookmarks
 
     Private Sub SaveBookmark()
         ' sync_metadata is dropped before the file is overwritten in place.
-        Dim removed = o_JObject.Remove("sync_metadata")
+        o_JObject.Remove("sync_metadata")
         Dim output = JsonConvert.SerializeObject(o_JObject, Formatting.Indented)
         File.WriteAllText(bookmarkPath, output)
     End Sub
@@ -176,7 +176,7 @@ Public Class JsonBookmarks
     Private Function SetChildren(bookmarkbar_newchildren As List(Of Child), other_newchildren As List(Of Child)) As String
         o_JObject("roots")("bookmark_bar")("children") = JArray.FromObject(bookmarkbar_newchildren)
         o_JObject("roots")("other")("children") = JArray.FromObject(other_newchildren)
-        Dim removed = o_JObject.Remove("sync_metadata")
+        o_JObject.Remove("sync_metadata")
         Return JsonConvert.SerializeObject(o_JObject, Formatting.Indented)
     End Function
 
@@ -199,9 +199,9 @@ Public Class JsonBookmarks
             Try
                 ' Chromium stores times as microseconds since 1601 UTC; FromFileTimeUtc takes
                 ' 100-nanosecond ticks, so one second is 1,000,000 µs × 10 = 10,000,000 ticks.
-                Dim wo As Long = Convert.ToInt64(OriginalTime)
-                Dim p As Long = 10  '微秒转成100纳秒
-                Return System.TimeZoneInfo.ConvertTimeFromUtc(DateTime.FromFileTimeUtc(p * wo), System.TimeZoneInfo.Local).ToString
+                Dim microseconds As Long = Convert.ToInt64(OriginalTime)
+                '微秒转成100纳秒
+                Return System.TimeZoneInfo.ConvertTimeFromUtc(DateTime.FromFileTimeUtc(10 * microseconds), System.TimeZoneInfo.Local).ToString
             Catch ex As Exception
                 Return OriginalTime
             End Try

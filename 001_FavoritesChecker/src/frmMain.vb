@@ -66,7 +66,7 @@ Public Class frmMain
         MyBase.ScaleControl(factor, specified)
     End Sub
 
-    Private Sub frmFavoritesChecker_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim fi As New frmInitializing
         fi.Show(Me)
         ' Lets the initializing form paint before the blocking load work starts.
@@ -101,8 +101,8 @@ Public Class frmMain
         atEdgeBookmarks.DeepSort = True
         atChromeBookmarks.DeepSort = True
 
-        IniEdgeJosnBookmarks()
-        InitChromeJosnBookmarks()
+        InitEdgeJsonBookmarks()
+        InitChromeJsonBookmarks()
 
         fi.Close()
 
@@ -129,7 +129,7 @@ Public Class frmMain
     ''' English leaves the default strings from New and the designer unchanged.
     ''' </summary>
     Private Sub MultiLanguage()
-        'Only proccess this function when current language is defferent than default language.
+        'Only process this function when the current language is different from the default language.
 
         If W11MPCL.MultiLanguage.CurrentLanguage = W11MPCL.MultiLanguage.LanguageType.English.ToString Then
             Exit Sub
@@ -218,7 +218,7 @@ Public Class frmMain
         End If
     End Sub
 
-    Private Sub IniEdgeJosnBookmarks()
+    Private Sub InitEdgeJsonBookmarks()
         ' Only the Default profile is read. A missing file hides the tab and leaves its
         ' checked-node list empty.
         Dim JsonPath As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Microsoft\Edge\User Data\Default\Bookmarks"
@@ -243,7 +243,7 @@ Public Class frmMain
         listCheckedNodesEdge = o_EdgeJsonBookmarks.listCheckedNodesEdgeChrome
     End Sub
 
-    Private Sub InitChromeJosnBookmarks()
+    Private Sub InitChromeJsonBookmarks()
         Dim JsonPath As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Google\Chrome\User Data\Default\Bookmarks"
         If File.Exists(JsonPath) = False Then
             stiChrome.Visible = False
@@ -265,14 +265,14 @@ Public Class frmMain
 
     Private Sub btnXOptions_Click(sender As Object, e As EventArgs) Handles btnxOptions.Click
         Dim fo As New frmOptions
-        Dim result As DialogResult = fo.ShowDialog
+        fo.ShowDialog()
     End Sub
 
     Private Sub btnxOpen_Click(sender As Object, e As EventArgs) Handles btnxOpen.Click
         ' Cell 1 holds the URL, which Process.Start opens with the default handler. The button is
         ' only enabled while a visible node is selected.
         Dim uriPath As String = currentAdvTree.SelectedNode.Cells.Item(1).Text
-        Dim myProcess As System.Diagnostics.Process = System.Diagnostics.Process.Start(uriPath)
+        System.Diagnostics.Process.Start(uriPath)
     End Sub
 
 
@@ -299,10 +299,10 @@ Public Class frmMain
 
     ''' <summary>
     ''' Runs the whole check on a pool thread so the form stays responsive, with at most
-    ''' threadNumber URLs in flight at once. IPColumnIndex 6 and ReponseColumnIndex 7 match the
+    ''' threadNumber URLs in flight at once. IPColumnIndex 6 and ResponseColumnIndex 7 match the
     ''' column order set in the designer.
     ''' </summary>
-    Sub CheckFavoritesAsync(Nodes() As DevComponents.AdvTree.Node, IPColumnIndex As Byte, ReponseColumnIndex As Byte, CancellationToken As CancellationToken)
+    Sub CheckFavoritesAsync(Nodes() As DevComponents.AdvTree.Node, IPColumnIndex As Byte, ResponseColumnIndex As Byte, CancellationToken As CancellationToken)
         Dim newTask = Task.Run(Sub()
                                    Dim minWorkerThreads, minCompletionPortThreads As Integer
                                    ThreadPool.GetMinThreads(minWorkerThreads, minCompletionPortThreads)
@@ -324,10 +324,10 @@ Public Class frmMain
                                                             Try
                                                                 ' The in-progress text shows before the request,
                                                                 ' which can block for up to timeout.
-                                                                Invoke(Sub() node.Cells(ReponseColumnIndex).Text = str4 & "...")
+                                                                Invoke(Sub() node.Cells(ResponseColumnIndex).Text = str4 & "...")
                                                                 Dim url As String = node.Cells(1).Text
                                                                 Dim response As String = InternetConnectionCheck.IsURLAccessible(url, timeout)
-                                                                Invoke(Sub() node.Cells(ReponseColumnIndex).Text = response)
+                                                                Invoke(Sub() node.Cells(ResponseColumnIndex).Text = response)
                                                                 ' Only a response equal to this decoded reference
                                                                 ' string records the IP and leaves the node
                                                                 ' unchecked. Every other response styles the node as
@@ -445,11 +445,11 @@ Public Class frmMain
     End Function
 
     ' Extract HostName from url, support http and https url.
-    Private Function URLToHostName(URl As String) As String
+    Private Function URLToHostName(URL As String) As String
         Dim HostName As String = ""
 
         Try
-            HostName = URl.Remove(0, URl.IndexOf("://") + 3)
+            HostName = URL.Remove(0, URL.IndexOf("://") + 3)
             HostName = HostName.Substring(0, HostName.IndexOf("/"))
             ' A port is not part of the host name the IP lookup takes.
             HostName = HostName.Split(":"c)(0)
@@ -482,7 +482,7 @@ Public Class frmMain
         checkingAll = False
     End Sub
 
-    Private Sub atIEBookmarks_AfterCheck(sender As Object, e As DevComponents.AdvTree.AdvTreeCellEventArgs) Handles atChromeBookmarks.AfterCheck, atEdgeBookmarks.AfterCheck
+    Private Sub atBookmarks_AfterCheck(sender As Object, e As DevComponents.AdvTree.AdvTreeCellEventArgs) Handles atChromeBookmarks.AfterCheck, atEdgeBookmarks.AfterCheck
         ' While checkingAll is True, the refresh for each node is skipped.
         If checkingAll = True Then
             Exit Sub
@@ -491,7 +491,7 @@ Public Class frmMain
         SetControlStatus()
     End Sub
 
-    Private Sub atIEBookmarks_SelectedIndexChanged(sender As Object, e As EventArgs) Handles atChromeBookmarks.SelectedIndexChanged, atEdgeBookmarks.SelectedIndexChanged
+    Private Sub atBookmarks_SelectedIndexChanged(sender As Object, e As EventArgs) Handles atChromeBookmarks.SelectedIndexChanged, atEdgeBookmarks.SelectedIndexChanged
         SetControlStatus()
     End Sub
 

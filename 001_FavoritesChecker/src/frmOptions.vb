@@ -11,7 +11,7 @@ Public Class frmOptions
             ' The Value setter throws when the stored value is outside 5 to 30, and the empty
             ' Catch then keeps the designer value of 30. The thread count below works the same
             ' way, with a range of 1 to 20 and a default of 5.
-            nudTimeOut.Value = CType(Module_Options.FCTimeout, Integer)
+            nudTimeOut.Value = Module_Options.FCTimeout
         Catch ex As Exception
         End Try
 
