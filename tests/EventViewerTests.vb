@@ -103,9 +103,9 @@ Public Class EventViewerTests
         Dim f = OpenBehindGate()
         Dim before As Node = f.atEventLog.Nodes(0)
         f.cbDateRange.SelectedValue = "-1"
-        f.dtpTime1.Value = Now.Date.AddDays(1)
-        f.dtpTime2.Value = Now.Date
-        Invoke(f, "BtnxOK_Click", Nothing, EventArgs.Empty)
+        f.dtpStartTime.Value = Now.Date.AddDays(1)
+        f.dtpEndTime.Value = Now.Date
+        Invoke(f, "btnxOK_Click", Nothing, EventArgs.Empty)
         Assert.Same(before, f.atEventLog.Nodes(0))
         Assert.Contains(Application.OpenForms.Cast(Of Form), Function(t) t.Controls.Count = 1 AndAlso t.Controls(0).Text = Field(f, "str10"))
         f.Dispose()
@@ -176,7 +176,7 @@ Public Class EventViewerTests
                                     box.Close()
                                 End Sub
         closer.Start()
-        Invoke(f, "btnxWindowsEventLogViewer_Click", Nothing, EventArgs.Empty)
+        Invoke(f, "btnxWindowsEventViewer_Click", Nothing, EventArgs.Empty)
         closer.Dispose()
         Assert.False(String.IsNullOrEmpty(message))
         f.Dispose()
@@ -221,8 +221,8 @@ Public Class EventViewerTests
             New EventInfo("A", 2, "Error", "EvtSys", Now, "a"),
             New EventInfo("B", 2, "Error", "EvtSys", Now.AddDays(-5), "b"),
             New EventInfo("C", 2, "Error", "EvtSys", Now.AddDays(-20), "c")}
-        f.dtpTime1.Value = Now.Date.AddDays(-25)
-        f.dtpTime2.Value = Now.Date.AddDays(-10)
+        f.dtpStartTime.Value = Now.Date.AddDays(-25)
+        f.dtpEndTime.Value = Now.Date.AddDays(-10)
         Invoke(f, "GroupEvent", events, "2", showDays)
         Assert.Equal(expected, String.Join(" ", f.atEventLog.Nodes.Cast(Of Node).Select(Function(n) n.Text).OrderBy(Function(t) t)))
         f.Dispose()

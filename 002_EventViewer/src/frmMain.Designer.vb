@@ -29,8 +29,8 @@ Partial Class frmMain
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmMain))
         Me.cbcbLevel = New PresentationControls.CheckBoxComboBox()
         Me.cbDateRange = New System.Windows.Forms.ComboBox()
-        Me.dtpTime1 = New System.Windows.Forms.DateTimePicker()
-        Me.dtpTime2 = New System.Windows.Forms.DateTimePicker()
+        Me.dtpStartTime = New System.Windows.Forms.DateTimePicker()
+        Me.dtpEndTime = New System.Windows.Forms.DateTimePicker()
         Me.epQueryConditions = New DevComponents.DotNetBar.ExpandablePanel()
         Me.PanelLeft = New System.Windows.Forms.Panel()
         Me.btnxWindowsEventViewer = New DevComponents.DotNetBar.ButtonX()
@@ -88,23 +88,23 @@ Partial Class frmMain
         Me.cbDateRange.Size = New System.Drawing.Size(167, 23)
         Me.cbDateRange.TabIndex = 8
         '
-        'dtpTime1
+        'dtpStartTime
         '
-        Me.dtpTime1.Enabled = False
-        Me.dtpTime1.Location = New System.Drawing.Point(19, 235)
-        Me.dtpTime1.Margin = New System.Windows.Forms.Padding(2)
-        Me.dtpTime1.Name = "dtpTime1"
-        Me.dtpTime1.Size = New System.Drawing.Size(134, 23)
-        Me.dtpTime1.TabIndex = 9
+        Me.dtpStartTime.Enabled = False
+        Me.dtpStartTime.Location = New System.Drawing.Point(19, 235)
+        Me.dtpStartTime.Margin = New System.Windows.Forms.Padding(2)
+        Me.dtpStartTime.Name = "dtpStartTime"
+        Me.dtpStartTime.Size = New System.Drawing.Size(134, 23)
+        Me.dtpStartTime.TabIndex = 9
         '
-        'dtpTime2
+        'dtpEndTime
         '
-        Me.dtpTime2.Enabled = False
-        Me.dtpTime2.Location = New System.Drawing.Point(19, 296)
-        Me.dtpTime2.Margin = New System.Windows.Forms.Padding(2)
-        Me.dtpTime2.Name = "dtpTime2"
-        Me.dtpTime2.Size = New System.Drawing.Size(134, 23)
-        Me.dtpTime2.TabIndex = 10
+        Me.dtpEndTime.Enabled = False
+        Me.dtpEndTime.Location = New System.Drawing.Point(19, 296)
+        Me.dtpEndTime.Margin = New System.Windows.Forms.Padding(2)
+        Me.dtpEndTime.Name = "dtpEndTime"
+        Me.dtpEndTime.Size = New System.Drawing.Size(134, 23)
+        Me.dtpEndTime.TabIndex = 10
         '
         'epQueryConditions
         '
@@ -184,10 +184,10 @@ Partial Class frmMain
         Me.gbEventInformation.Controls.Add(Me.lblStartTime)
         Me.gbEventInformation.Controls.Add(Me.lblCreationDate)
         Me.gbEventInformation.Controls.Add(Me.lblLevel)
-        Me.gbEventInformation.Controls.Add(Me.dtpTime1)
+        Me.gbEventInformation.Controls.Add(Me.dtpStartTime)
         Me.gbEventInformation.Controls.Add(Me.lblName)
         Me.gbEventInformation.Controls.Add(Me.cbLogName)
-        Me.gbEventInformation.Controls.Add(Me.dtpTime2)
+        Me.gbEventInformation.Controls.Add(Me.dtpEndTime)
         Me.gbEventInformation.Controls.Add(Me.cbcbLevel)
         Me.gbEventInformation.Controls.Add(Me.cbDateRange)
         Me.gbEventInformation.Location = New System.Drawing.Point(9, 12)
@@ -426,8 +426,8 @@ Partial Class frmMain
 
     Friend WithEvents cbcbLevel As PresentationControls.CheckBoxComboBox
     Friend WithEvents cbDateRange As ComboBox
-    Friend WithEvents dtpTime1 As DateTimePicker
-    Friend WithEvents dtpTime2 As DateTimePicker
+    Friend WithEvents dtpStartTime As DateTimePicker
+    Friend WithEvents dtpEndTime As DateTimePicker
     Friend WithEvents epQueryConditions As DevComponents.DotNetBar.ExpandablePanel
     Friend WithEvents PanelLeft As Panel
     Friend WithEvents lblName As Label

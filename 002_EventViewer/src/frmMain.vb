@@ -1,6 +1,5 @@
 Imports W11MPCL
 Imports W11MPCL.FormSetting
-Imports W11MPCL.DisplayError
 Imports W11MPCL.MultiLanguage
 Imports W11MPCL.MyClsIcon
 Imports W11MPCL.FindSearchEngine
@@ -84,8 +83,6 @@ Public Class frmMain
             ComboBoxSetting.AddDataToComboBox(cbLogName, alist)
         Next
         cbLogName.SelectedValue = "System"
-
-        Dim str5Split As String = str3.Replace("&", "")
 
         alist = New ArrayList()
         alist.Add(str2 & "=0")
@@ -203,8 +200,7 @@ Public Class frmMain
         Dim ListEventInfo As List(Of EventInfo)
         ListEventInfo = GetAllEventsByLogName(cbLogName.SelectedValue)
 
-        Dim mStr11 As String = str11.Replace("&", cbLogName.Text)
-        liStatus.Text = mStr11 & " " & ListEventInfo.Count
+        liStatus.Text = str11.Replace("&", cbLogName.Text) & " " & ListEventInfo.Count
         ' Built as, for example, "1||2" when the first two levels are checked; if nothing is
         ' checked it stays empty and no event passes the filter.
         Dim IncludedLevels As String = ""
@@ -221,17 +217,17 @@ Public Class frmMain
 
         GroupEvent(ListEventInfo, IncludedLevels, CInt(cbDateRange.SelectedValue))
 
-        Dim mCount As Integer = 0
+        Dim shownCount As Integer = 0
         ' Every top-level node left by GroupEvent has children, so this total is the number of
         ' events shown.
         For Each atNode As Node In atEventLog.Nodes
             If atNode.HasChildNodes = True Then
-                mCount = mCount + atNode.Nodes.Count
+                shownCount = shownCount + atNode.Nodes.Count
             Else
-                mCount = mCount + 1
+                shownCount = shownCount + 1
             End If
         Next
-        liStatus.Text = liStatus.Text & "   |   " & str12 & " " & mCount
+        liStatus.Text = liStatus.Text & "   |   " & str12 & " " & shownCount
         frmInitializing.Close()
         Application.DoEvents()
     End Sub
@@ -283,7 +279,7 @@ Public Class frmMain
                 ' events from the 3rd on pass. Events dated after today also pass.
                 If ShowDays = 0 OrElse (ShowDays > 0 AndAlso Now.Date.Subtract(eventTime.Date) <= TimeSpan.FromDays(ShowDays)) Then
                     timeIsSelected = True
-                ElseIf ShowDays = -1 AndAlso eventTime.Date >= dtpTime1.Value.Date AndAlso eventTime.Date <= dtpTime2.Value.Date Then
+                ElseIf ShowDays = -1 AndAlso eventTime.Date >= dtpStartTime.Value.Date AndAlso eventTime.Date <= dtpEndTime.Value.Date Then
                     timeIsSelected = True
                 End If
 
@@ -325,19 +321,19 @@ Public Class frmMain
     Private Sub cbDateRange_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbDateRange.SelectedIndexChanged
         If initFinished = True Then
             If cbDateRange.SelectedValue = "-1" Then
-                dtpTime1.Enabled = True
-                dtpTime2.Enabled = True
+                dtpStartTime.Enabled = True
+                dtpEndTime.Enabled = True
             Else
-                dtpTime1.Enabled = False
-                dtpTime2.Enabled = False
+                dtpStartTime.Enabled = False
+                dtpEndTime.Enabled = False
             End If
         End If
     End Sub
 
-    Private Sub BtnxOK_Click(sender As Object, e As EventArgs) Handles btnxOK.Click
+    Private Sub btnxOK_Click(sender As Object, e As EventArgs) Handles btnxOK.Click
         ' A start date after the end date is refused and the current tree is kept.
         If cbDateRange.SelectedValue = -1 AndAlso
-            dtpTime1.Value.Date > dtpTime2.Value.Date Then
+            dtpStartTime.Value.Date > dtpEndTime.Value.Date Then
 
             ShowHelpTip.ToastNotification(Me, str10, 5000, DevComponents.DotNetBar.eToastPosition.MiddleCenter)
             Exit Sub
@@ -370,7 +366,7 @@ Public Class frmMain
         End If
     End Sub
 
-    Private Sub btnxWindowsEventLogViewer_Click(sender As Object, e As EventArgs) Handles btnxWindowsEventViewer.Click
+    Private Sub btnxWindowsEventViewer_Click(sender As Object, e As EventArgs) Handles btnxWindowsEventViewer.Click
         Try
             Dim eventViewerProcess As New Process
             ' A .msc file is not an executable, so it opens through the shell association.
@@ -394,18 +390,17 @@ Public Class frmMain
     ''' <summary>
     ''' Items are looked up by title, so each title must be unique in the box.
     ''' </summary>
-    Private Sub AddCheckBoxComboBoxItem(CheckBoxComboBoxName As CheckBoxComboBox, ItemTitle As String, Tag As String, Checked As Boolean)
-        With CheckBoxComboBoxName
+    Private Sub AddCheckBoxComboBoxItem(TargetComboBox As CheckBoxComboBox, ItemTitle As String, Tag As String, Checked As Boolean)
+        With TargetComboBox
             .Items.Add(ItemTitle)
             .CheckBoxItems(ItemTitle).Tag = Tag
             .CheckBoxItems(ItemTitle).Checked = Checked
         End With
     End Sub
 
-    Private Sub cbcbComputerAdd_Click(sender As Object, e As EventArgs) Handles cbcbLevel.Click
+    Private Sub cbcbLevel_Click(sender As Object, e As EventArgs) Handles cbcbLevel.Click
         Try
-            Dim computerCheckBoxcomboBox = CType(sender, CheckBoxComboBox)
-            computerCheckBoxcomboBox.Focus()
+            CType(sender, CheckBoxComboBox).Focus()
         Catch ex As Exception
         End Try
     End Sub
