@@ -21,7 +21,7 @@ Namespace W11MPCL
         ''' The file's description from its version information, or its name without the extension
         ''' when it has none.
         ''' </summary>
-        Public Shared Function GetFileDescriptoin(path As String) As String
+        Public Shared Function GetFileDescription(path As String) As String
             Dim description As String = ""
             Try
                 description = FileVersionInfo.GetVersionInfo(path).FileDescription

@@ -261,7 +261,7 @@ Public Class HotkeyManagerTests
         f.tbxTitle.Text = "new"
         Assert.True(f.btnXSave.Enabled)
         PressKeys(Keys.F5 Or Keys.Control Or Keys.Shift)
-        Invoke(f, "tbHotkey_MouseClick", f.tbxHotkey, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Invoke(f, "tbxHotkey_MouseClick", f.tbxHotkey, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
         Assert.Equal(" Ctrl + Shift + F5", f.tbxHotkey.Text)
         Invoke(f, "btnXSave_Click", Nothing, EventArgs.Empty)
         Assert.Equal({"new", " Ctrl + Shift + F5", "Enabled", "/bin/true", "", "", "0", id, "116"}, GetHotkeyItems().Rows(0).ItemArray.Cast(Of String))
@@ -271,7 +271,7 @@ Public Class HotkeyManagerTests
         ' A disabled item keeps the new combination for Enable.
         Invoke(f, "biDisable_Click", Nothing, EventArgs.Empty)
         PressKeys(Keys.F12 Or Keys.Control)
-        Invoke(f, "tbHotkey_MouseClick", f.tbxHotkey, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Invoke(f, "tbxHotkey_MouseClick", f.tbxHotkey, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
         Invoke(f, "btnXSave_Click", Nothing, EventArgs.Empty)
         Invoke(f, "biEnable_Click", Nothing, EventArgs.Empty)
         Assert.True(Registered(2, Keys.F12))
@@ -280,7 +280,7 @@ Public Class HotkeyManagerTests
         ' A combination another program holds: the item is shown and kept as disabled.
         NativeMethods.RegisterHotKey(New IntPtr(1), 1, 2, Keys.F11)
         PressKeys(Keys.F11 Or Keys.Control)
-        Invoke(f, "tbHotkey_MouseClick", f.tbxHotkey, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Invoke(f, "tbxHotkey_MouseClick", f.tbxHotkey, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
         Invoke(f, "btnXSave_Click", Nothing, EventArgs.Empty)
         NativeMethods.UnregisterHotKey(New IntPtr(1), 1)
         Assert.False(Registered(2, Keys.F12))

@@ -76,7 +76,7 @@ Public Class frmMain
     End Sub
 #End Region
 
-#Region "From Event"
+#Region "Form Event"
     Private Sub frmMain_Load(sender As Object, e As EventArgs) Handles Me.Load
         MultiLanguage()
         Me.Text = appTitle & " (" & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & ")"
@@ -143,7 +143,7 @@ Public Class frmMain
                 Dim DisplayName As String = FileDirectoryInfo.GetFileFolderDisplayName(Path)
                 AddDataToAdvTree(DisplayName, Path)
             Else
-                Dim DisplayName As String = FileDirectoryInfo.GetFileDescriptoin(Path)
+                Dim DisplayName As String = FileDirectoryInfo.GetFileDescription(Path)
                 AddDataToAdvTree(DisplayName, Path)
             End If
         End If
@@ -158,9 +158,8 @@ Public Class frmMain
         ' 786 is WM_HOTKEY. Its wParam is the ID that was passed to RegisterHotKey, which this
         ' form keeps as text in cell 7 of each node.
         If m.Msg = 786 Then
-            Dim wParam As IntPtr = m.WParam
             For Each Item As Node In atHotkey.Nodes
-                If Item.Cells(7).Text = wParam.ToString Then
+                If Item.Cells(7).Text = m.WParam.ToString Then
                     Dim myProcess As New System.Diagnostics.Process()
                     ' The .NET Framework starts processes through the shell by default, so
                     ' folders, links and documents open in their associated handler, not only
@@ -198,7 +197,7 @@ Public Class frmMain
                     Else
                         arrItem(7) = GlobalAddAtom(Guid.NewGuid.ToString)
                     End If
-                    WriteNodeToTreeAdv(arrItem)
+                    WriteNodeToAdvTree(arrItem)
                 Catch ex As Exception
                 End Try
             Next
@@ -256,12 +255,12 @@ Public Class frmMain
 #Region "Add Items by MenuBar"
     Private Sub biAddFile_Click(sender As Object, e As EventArgs) Handles biAddFile.Click
         Try
-            OpenFileDialog1.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles).ToString
+            OpenFileDialog1.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)
             OpenFileDialog1.FileName = ""
             OpenFileDialog1.DereferenceLinks = False
             If OpenFileDialog1.ShowDialog = DialogResult.OK Then
                 Dim FilePath As String = OpenFileDialog1.FileName
-                Dim DisplayName As String = FileDirectoryInfo.GetFileDescriptoin(FilePath)
+                Dim DisplayName As String = FileDirectoryInfo.GetFileDescription(FilePath)
                 AddDataToAdvTree(DisplayName, FilePath)
             End If
         Catch ex As Exception
@@ -270,7 +269,7 @@ Public Class frmMain
 
     Private Sub biAddFolder_Click(sender As Object, e As EventArgs) Handles biAddFolder.Click
         Try
-            FolderBrowserDialog1.SelectedPath = Environment.GetFolderPath(Environment.SpecialFolder.Personal).ToString
+            FolderBrowserDialog1.SelectedPath = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
             If FolderBrowserDialog1.ShowDialog = DialogResult.OK Then
                 Dim FilePath As String = FolderBrowserDialog1.SelectedPath
                 Dim DisplayName As String = FileDirectoryInfo.GetFileFolderDisplayName(FilePath)
@@ -290,7 +289,7 @@ Public Class frmMain
             OpenFileDialog1.FileName = ""
             If OpenFileDialog1.ShowDialog = DialogResult.OK Then
                 FilePath = OpenFileDialog1.FileName
-                Dim DisplayName As String = FileDirectoryInfo.GetFileDescriptoin(FilePath)
+                Dim DisplayName As String = FileDirectoryInfo.GetFileDescription(FilePath)
                 AddDataToAdvTree(DisplayName, FilePath)
             End If
         Catch ex As Exception
@@ -299,16 +298,16 @@ Public Class frmMain
 
     Private Sub biAddStartMenu_Click(sender As Object, e As EventArgs) Handles biAddStartMenu.Click
         Try
-            Dim MyPro As New Process
-            With MyPro.StartInfo
+            Dim myProcess As New Process
+            With myProcess.StartInfo
                 ' The helper runs with a random registry key, and its result is read back from the
                 ' registry after it exits. Fields are separated by "$": name, then path. The
                 ' parameter is deleted after use.
                 .FileName = Application.StartupPath & "\" & ExeHotkeyShortcut
                 .Arguments = PassParamsByREG.GetRandomKey(Me)
             End With
-            MyPro.Start()
-            MyPro.WaitForExit()
+            myProcess.Start()
+            myProcess.WaitForExit()
             Dim ParamList As List(Of String) = PassParamsByREG.ReadWriteParam
             If ParamList IsNot Nothing Then
                 Dim MyParams As String() = ParamList(0).Split("$")
@@ -399,12 +398,12 @@ Public Class frmMain
             Exit Sub
         End If
         arrItem(8) = newKeyCode
-        WriteNodeToTreeAdv(arrItem)
+        WriteNodeToAdvTree(arrItem)
         WriteHotkeyItemsToRegistry()
         Call SetControlStatus()
     End Sub
 
-    Private Sub WriteNodeToTreeAdv(arrItem() As String)
+    Private Sub WriteNodeToAdvTree(arrItem() As String)
         Dim nodNew As New Node(arrItem(0))
         Dim bmp As Image
         If arrItem(5) <> "" Then
@@ -547,7 +546,7 @@ Public Class frmMain
     ''' The text is cleared while the capture dialog is open, and cancelling restores the previous
     ''' value.
     ''' </summary>
-    Private Sub tbHotkey_MouseClick(sender As Object, e As MouseEventArgs) Handles tbxHotkey.MouseClick
+    Private Sub tbxHotkey_MouseClick(sender As Object, e As MouseEventArgs) Handles tbxHotkey.MouseClick
         Dim OldValue As String = DirectCast(sender, TextBoxBase).Text
         DirectCast(sender, TextBoxBase).Text = ""
         newHotKeys = ""
@@ -577,7 +576,7 @@ Public Class frmMain
                 selNode.Cells(1).Text = tbxHotkey.Text
                 ' The new key code is kept for every item; only enabled items are re-registered, and
                 ' the ID stays the same. newKeyCode is whatever the last capture in
-                ' tbHotkey_MouseClick left there.
+                ' tbxHotkey_MouseClick left there.
                 If ChangedHotkey = True Then selNode.Cells(8).Text = newKeyCode
                 If ChangedHotkey = True AndAlso selNode.Cells(2).Text = str1 Then
                     Dim HotkeyID As Integer = Convert.ToInt32(selNode.Cells(7).Text)
@@ -586,7 +585,7 @@ Public Class frmMain
                     Dim ModifierKey As Integer = GetModifiers(selNode.Cells(1).Text)
                     ' The old combination is already released, so an item whose new one is
                     ' refused is shown and saved as disabled.
-                    If RegisterHotKey(Me.Handle, HotkeyID, ModifierKey, CInt(newKeyCode)) = False Then
+                    If RegisterHotKey(Me.Handle, HotkeyID, ModifierKey, newKeyCode) = False Then
                         selNode.Cells(2).Text = str2
                         SetAdvTree.SetNodeAsDisabledElementStyle(selNode)
                         SetControlStatus()
@@ -623,9 +622,7 @@ Public Class frmMain
     ''' </summary>
     Private Function AddAtomRegisterHotkey(Hotkeys As String, KeyCode As Integer) As Integer
         Try
-            Dim NewGUID As System.Guid = System.Guid.NewGuid
-            Dim GUIDString = NewGUID.ToString
-            Dim ItemID As Integer = GlobalAddAtom(GUIDString)
+            Dim ItemID As Integer = GlobalAddAtom(Guid.NewGuid.ToString)
             If ItemID <> 0 Then
                 Dim ModifierKey As Integer = GetModifiers(Hotkeys)
                 If RegisterHotKey(Me.Handle, ItemID, ModifierKey, KeyCode) <> False Then
@@ -715,14 +712,14 @@ Public Class frmMain
                 ' Save starts disabled for each refreshed selection.
                 btnXSave.Enabled = False
                 With atHotkey.SelectedNode
-                    Dim bln1 As Boolean
+                    Dim itemEnabled As Boolean
                     If .Cells(2).Text = str1 Then
-                        bln1 = True
+                        itemEnabled = True
                     Else
-                        bln1 = False
+                        itemEnabled = False
                     End If
-                    biEnable.Enabled = Not (bln1)
-                    biDisable.Enabled = bln1
+                    biEnable.Enabled = Not (itemEnabled)
+                    biDisable.Enabled = itemEnabled
                     tbxTitle.Text = .Text
                     tbxHotkey.Text = .Cells(1).Text
                 End With
