@@ -174,14 +174,14 @@ Public Class HardwareMonitorTests
         Dim f = OpenBehindGate()
         Dim t As AdvTree = Tree(f)
         SetField(f, "initFinished", True)
-        f.sbToggle.Tag = "collaps"
+        f.sbToggle.Tag = "collapse"
         Invoke(f, "sbToggle_Click", Nothing, EventArgs.Empty)
         t.FindNodeByDataKey("thisPC").Expand()
         t.FindNodeByDataKey("/ram").Expand()
-        Assert.Equal({"thisPC", "/ram"}, Module_Config.GetAllExpanedNodeIDs())
+        Assert.Equal({"thisPC", "/ram"}, Module_Config.GetAllExpandedNodeIDs())
         Invoke(f, "sbToggle_Click", Nothing, EventArgs.Empty)
         Assert.All(SensorRows(t.Nodes), Sub(s) Assert.True(s.Parent.Expanded AndAlso s.Parent.Parent.Expanded))
-        Assert.Equal("collaps", f.sbToggle.Tag)
+        Assert.Equal("collapse", f.sbToggle.Tag)
         f.Dispose()
     End Sub
 

@@ -48,7 +48,7 @@ Module Module_Config
     ''' <summary>
     ''' The DataKeys saved by WriteExpandedNodeIDs, or Nothing when nothing was saved yet.
     ''' </summary>
-    Public Function GetAllExpanedNodeIDs() As List(Of String)
+    Public Function GetAllExpandedNodeIDs() As List(Of String)
         Using key As RegistryKey = Registry.CurrentUser.OpenSubKey(configKeyName)
             If key Is Nothing OrElse key.GetValue("ExpandedNodeIDs") Is Nothing Then Return Nothing
             Return CType(key.GetValue("ExpandedNodeIDs"), String()).ToList

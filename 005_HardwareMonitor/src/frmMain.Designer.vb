@@ -37,7 +37,7 @@ Partial Class frmMain
         Me.atHardwareMonitor = New DevComponents.AdvTree.AdvTree()
         Me.chSensor = New DevComponents.AdvTree.ColumnHeader()
         Me.chCurrent = New DevComponents.AdvTree.ColumnHeader()
-        Me.chMaximize = New DevComponents.AdvTree.ColumnHeader()
+        Me.chMaximum = New DevComponents.AdvTree.ColumnHeader()
         Me.chID = New DevComponents.AdvTree.ColumnHeader()
         Me.chFormat = New DevComponents.AdvTree.ColumnHeader()
         Me.NodeConnector1 = New DevComponents.AdvTree.NodeConnector()
@@ -137,7 +137,7 @@ Partial Class frmMain
         Me.atHardwareMonitor.BackgroundStyle.CornerType = DevComponents.DotNetBar.eCornerType.Square
         Me.atHardwareMonitor.Columns.Add(Me.chSensor)
         Me.atHardwareMonitor.Columns.Add(Me.chCurrent)
-        Me.atHardwareMonitor.Columns.Add(Me.chMaximize)
+        Me.atHardwareMonitor.Columns.Add(Me.chMaximum)
         Me.atHardwareMonitor.Columns.Add(Me.chID)
         Me.atHardwareMonitor.Columns.Add(Me.chFormat)
         Me.atHardwareMonitor.Dock = System.Windows.Forms.DockStyle.Fill
@@ -166,11 +166,11 @@ Partial Class frmMain
         Me.chCurrent.Text = "Current"
         Me.chCurrent.Width.Absolute = 100
         '
-        'chMaximize
+        'chMaximum
         '
-        Me.chMaximize.Name = "chMaximize"
-        Me.chMaximize.Text = "Maximize"
-        Me.chMaximize.Width.Absolute = 100
+        Me.chMaximum.Name = "chMaximum"
+        Me.chMaximum.Text = "Maximize"
+        Me.chMaximum.Width.Absolute = 100
         '
         'chID
         '
@@ -225,7 +225,7 @@ Partial Class frmMain
     Private WithEvents atHardwareMonitor As DevComponents.AdvTree.AdvTree
     Private WithEvents chSensor As DevComponents.AdvTree.ColumnHeader
     Private WithEvents chCurrent As DevComponents.AdvTree.ColumnHeader
-    Private WithEvents chMaximize As DevComponents.AdvTree.ColumnHeader
+    Private WithEvents chMaximum As DevComponents.AdvTree.ColumnHeader
     Private WithEvents chID As DevComponents.AdvTree.ColumnHeader
     Private WithEvents chFormat As DevComponents.AdvTree.ColumnHeader
     Friend WithEvents NodeConnector1 As DevComponents.AdvTree.NodeConnector

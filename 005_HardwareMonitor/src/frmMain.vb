@@ -90,7 +90,7 @@ Public Class frmMain
 
         ' Nothing means no saved state, so everything is expanded. Saved IDs that no longer match
         ' a node are skipped.
-        Dim NodeIDs As List(Of String) = GetAllExpanedNodeIDs()
+        Dim NodeIDs As List(Of String) = GetAllExpandedNodeIDs()
         If NodeIDs Is Nothing Then
             atHardwareMonitor.ExpandAll()
         Else
@@ -104,7 +104,7 @@ Public Class frmMain
         End If
 
         ' Any value other than "expand" makes the next click collapse the tree.
-        sbToggle.Tag = "collaps"
+        sbToggle.Tag = "collapse"
 
         Try
             ' The tray tooltip gets the title up to the first "(". NotifyIcon.Text rejects texts
@@ -131,7 +131,7 @@ Public Class frmMain
 
             W11MPCL.MultiLanguage.ComponentUpdateLangText(chSensor, 1041) 'Sensor
             W11MPCL.MultiLanguage.ComponentUpdateLangText(chCurrent, 2880) 'Current
-            W11MPCL.MultiLanguage.ComponentUpdateLangText(chMaximize, 1537) 'Max
+            W11MPCL.MultiLanguage.ComponentUpdateLangText(chMaximum, 1537) 'Max
             W11MPCL.MultiLanguage.ComponentUpdateLangText(btnXOptions, 136) 'Options
             W11MPCL.MultiLanguage.ComponentUpdateLangText(btnXClose, 5) 'Close
             W11MPCL.MultiLanguage.ComponentUpdateLangText(mniShow, 1613) 'Show
@@ -275,29 +275,29 @@ Public Class frmMain
                 thisHW.Update()
                 ' The identifier becomes the node's DataKey. AddSensor finds the parent row by
                 ' comparing it with sensor.Hardware.Identifier.
-                Dim currentHWID1 As String = thisHW.Identifier.ToString
+                Dim hwID As String = thisHW.Identifier.ToString
                 Dim hwNode As New Node(TranslateText(thisHW.Name.Trim))
 
                 hwNode.Cells.Add(New Cell(""))
                 hwNode.Cells.Add(New Cell(""))
-                hwNode.Cells.Add(New Cell(currentHWID1))
+                hwNode.Cells.Add(New Cell(hwID))
                 hwNode.Cells.Add(New Cell(""))
-                hwNode.DataKey = currentHWID1
+                hwNode.DataKey = hwID
                 W11MPCL.FormSetting.SetAdvTreeNodeHeight(hwNode)
 
                 ' The icon is picked by substring of the identifier, tested in this order. A
                 ' device matching none gets no image.
-                If currentHWID1.Contains("mainboard") Then
+                If hwID.Contains("mainboard") Then
                     hwNode.Image = W11MPCL.DetectHardwares.GetSetupapiImageByDPI(50, iconSize)
-                ElseIf currentHWID1.Contains("cpu") Then
+                ElseIf hwID.Contains("cpu") Then
                     hwNode.Image = W11MPCL.DetectHardwares.GetDeviceImageByGUIDByDPI(W11MPCL.DetectHardwares.DeviceGUIDs.GUID_DEVCLASS_Processor, iconSize)
-                ElseIf currentHWID1.Contains("hdd") Then
+                ElseIf hwID.Contains("hdd") Then
                     hwNode.Image = W11MPCL.DetectHardwares.GetDeviceImageByGUIDByDPI(W11MPCL.DetectHardwares.DeviceGUIDs.GUID_DEVCLASS_DiskDrive, iconSize)
-                ElseIf currentHWID1.Contains("ram") Then
+                ElseIf hwID.Contains("ram") Then
                     hwNode.Image = W11MPCL.DetectHardwares.GetSetupapiImageByDPI(28, iconSize)
-                ElseIf currentHWID1.Contains("gpu") Then
+                ElseIf hwID.Contains("gpu") Then
                     hwNode.Image = W11MPCL.DetectHardwares.GetDeviceImageByGUIDByDPI(W11MPCL.DetectHardwares.DeviceGUIDs.GUID_DEVCLASS_Display, iconSize)
-                ElseIf currentHWID1.Contains("fan") Then
+                ElseIf hwID.Contains("fan") Then
                     hwNode.Image = W11MPCL.MyClsIcon.GetSystemImageresDLLImageByDPI(76, iconSize)
                 End If
 
@@ -361,41 +361,41 @@ Public Class frmMain
             Application.DoEvents()
         Next
 
-        Dim Node1 As New Node(strSensorType)
+        Dim typeNode As New Node(strSensorType)
 
-        Node1.Cells.Add(New Cell(""))
-        Node1.Cells.Add(New Cell(""))
-        Node1.Cells.Add(New Cell(NodeDataKey))
-        Node1.Cells.Add(New Cell(""))
+        typeNode.Cells.Add(New Cell(""))
+        typeNode.Cells.Add(New Cell(""))
+        typeNode.Cells.Add(New Cell(NodeDataKey))
+        typeNode.Cells.Add(New Cell(""))
 
-        Node1.DataKey = NodeDataKey
-        W11MPCL.FormSetting.SetAdvTreeNodeHeight(Node1)
+        typeNode.DataKey = NodeDataKey
+        W11MPCL.FormSetting.SetAdvTreeNodeHeight(typeNode)
 
         If sensor.SensorType = SensorType.Load Then
-            Node1.Image = W11MPCL.MyClsIcon.ExtractSpecifiedSizeImageByDPI(SystemDirectory & "\Taskmgr.exe", 32, iconSize)
+            typeNode.Image = W11MPCL.MyClsIcon.ExtractSpecifiedSizeImageByDPI(SystemDirectory & "\Taskmgr.exe", 32, iconSize)
         ElseIf sensor.SensorType = SensorType.Temperature Then
-            Node1.Image = W11MPCL.MyClsIcon.ExtractSpecifiedSizeImageByDPI(SystemDirectory & "\SensorsCpl.dll", 21, iconSize)
+            typeNode.Image = W11MPCL.MyClsIcon.ExtractSpecifiedSizeImageByDPI(SystemDirectory & "\SensorsCpl.dll", 21, iconSize)
         ElseIf sensor.SensorType = SensorType.Clock Then
-            Node1.Image = W11MPCL.MyClsIcon.GetSystemImageresDLLImageByDPI(144, iconSize)
+            typeNode.Image = W11MPCL.MyClsIcon.GetSystemImageresDLLImageByDPI(144, iconSize)
         ElseIf sensor.SensorType = SensorType.Power Then
-            Node1.Image = W11MPCL.DetectHardwares.GetDeviceImageByGUIDByDPI(W11MPCL.DetectHardwares.DeviceGUIDs.GUID_DEVCLASS_Battery, iconSize)
+            typeNode.Image = W11MPCL.DetectHardwares.GetDeviceImageByGUIDByDPI(W11MPCL.DetectHardwares.DeviceGUIDs.GUID_DEVCLASS_Battery, iconSize)
         ElseIf sensor.SensorType = SensorType.Voltage Then
-            Node1.Image = W11MPCL.DetectHardwares.GetSetupapiImageByDPI(43, iconSize)
+            typeNode.Image = W11MPCL.DetectHardwares.GetSetupapiImageByDPI(43, iconSize)
         Else
-            Node1.Image = W11MPCL.DetectHardwares.GetSetupapiImageByDPI(15, iconSize)
+            typeNode.Image = W11MPCL.DetectHardwares.GetSetupapiImageByDPI(15, iconSize)
         End If
 
         ' There is one group node per type name per hardware, compared without case. When the
-        ' group already exists this Node1 is discarded, and the sensor joins the existing group
-        ' below.
+        ' group already exists this typeNode is discarded, and the sensor joins the existing
+        ' group below.
         If Not HWNode Is Nothing AndAlso Not SameNameNodeExist(HWNode, strSensorType) Then
-            HWNode.Nodes.Add(Node1)
+            HWNode.Nodes.Add(typeNode)
         End If
 
-        Dim Node2 As New Node(TranslateText(sensor.Name.Trim))
+        Dim sensorNode As New Node(TranslateText(sensor.Name.Trim))
 
-        Dim str1 As String = ""
-        Dim str2 As String = ""
+        Dim strValue As String = ""
+        Dim strMax As String = ""
         Dim strFormat As String = ""
 
         If sensor.Value IsNot Nothing Then
@@ -430,26 +430,26 @@ Public Class frmMain
 
             ' For example, a temperature of 45.6 shows as "45.6 °C" and a voltage of 1.2 as "1.200
             ' V". The decimal separator follows the current culture.
-            str1 = String.Format(strFormat, sensor.Value)
-            str2 = String.Format(strFormat, sensor.Max)
+            strValue = String.Format(strFormat, sensor.Value)
+            strMax = String.Format(strFormat, sensor.Max)
         End If
 
-        Node2.Cells.Add(New Cell(str1))
-        Node2.Cells.Add(New Cell(str2))
-        Node2.Cells.Add(New Cell(SensorIdentifier))
+        sensorNode.Cells.Add(New Cell(strValue))
+        sensorNode.Cells.Add(New Cell(strMax))
+        sensorNode.Cells.Add(New Cell(SensorIdentifier))
         ' Hidden cell 4 keeps the format so the timer can reformat values without knowing the
         ' sensor type. Cells 1 to 4 follow the columns Current, Max, ID and Format, with cell 0
         ' being the node text.
-        Node2.Cells.Add(New Cell(strFormat))
+        sensorNode.Cells.Add(New Cell(strFormat))
 
-        Node2.DataKey = SensorIdentifier
-        W11MPCL.FormSetting.SetAdvTreeNodeHeight(Node2)
+        sensorNode.DataKey = SensorIdentifier
+        W11MPCL.FormSetting.SetAdvTreeNodeHeight(sensorNode)
 
-        ' Matching uses the same case-insensitive text test as SameNameNodeExist, so Node2 lands
+        ' Matching uses the same case-insensitive text test as SameNameNodeExist, so sensorNode lands
         ' in exactly the one group of its type.
         For Each childNode As Node In HWNode.Nodes
             If childNode.Text.ToLower = strSensorType.ToLower Then
-                childNode.Nodes.Add(Node2)
+                childNode.Nodes.Add(sensorNode)
             End If
             Application.DoEvents()
         Next
@@ -620,23 +620,22 @@ Public Class frmMain
                 thisSensorNode.Cells(2).Text = String.Format(strFormat, SensorValues(1))
 
                 If AlarmWhenTemperatureHigh Then
-                    Dim AlarmTemperatureCEL_1 As Integer = AlarmTemperatureCEL
                     ' A temperature is recognised only by the "°C" unit that AddSensor put into
                     ' its format, so changing that format string also turns off the alarm.
                     If thisSensorNode.Cells(2).Text.Contains("°C") Then
-                        If SensorValues(0) >= AlarmTemperatureCEL_1 AndAlso Not toastShown Then
-                            Dim strHardwareName As String = thisSensorNode.Cells(3).Text
+                        If SensorValues(0) >= AlarmTemperatureCEL AndAlso Not toastShown Then
+                            Dim nodeIdentifier As String = thisSensorNode.Cells(3).Text
                             Dim HardwareName As String = str35 'Hardware
 
                             ' Cell 3 holds the identifier. A sensor row sits under its type group,
                             ' which sits under the hardware or sub-hardware row, so Parent.Parent
                             ' is the device name. Any other device kind falls back to the generic
                             ' Hardware label.
-                            If strHardwareName.Contains("cpu") Then
+                            If nodeIdentifier.Contains("cpu") Then
                                 HardwareName = thisSensorNode.Text
-                            ElseIf strHardwareName.Contains("hdd") OrElse strHardwareName.Contains("gpu") Then
+                            ElseIf nodeIdentifier.Contains("hdd") OrElse nodeIdentifier.Contains("gpu") Then
                                 HardwareName = thisSensorNode.Parent.Parent.Text
-                            ElseIf strHardwareName.Contains("lpc") Then
+                            ElseIf nodeIdentifier.Contains("lpc") Then
                                 HardwareName = str36 & " " & thisSensorNode.Parent.Parent.Text
                             End If
 
@@ -691,15 +690,15 @@ Public Class frmMain
 
     Private Sub sbToggle_Click(sender As Object, e As EventArgs) Handles sbToggle.Click
         If sbToggle.Tag.ToString = "expand" Then
-            sbToggle.Tag = "collaps"
+            sbToggle.Tag = "collapse"
             atHardwareMonitor.ExpandAll()
             sbToggle.SymbolSet = eSymbolSet.Material
-            sbToggle.Symbol = ChrW("&He5ce")
+            sbToggle.Symbol = ChrW(&HE5CE)
         Else
             sbToggle.Tag = "expand"
             atHardwareMonitor.CollapseAll()
             sbToggle.SymbolSet = eSymbolSet.Material
-            sbToggle.Symbol = ChrW("&He5cf")
+            sbToggle.Symbol = ChrW(&HE5CF)
         End If
     End Sub
 
