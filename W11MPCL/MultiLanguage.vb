@@ -87,7 +87,7 @@ Namespace W11MPCL
         ''' <summary>
         ''' Sets a control's text, and its balloon text on balloon, from the language texts.
         ''' </summary>
-        Public Shared Sub ComponentUpdateLangTextBallooTipText(component As Control, balloon As DevComponents.DotNetBar.BalloonTip, textId As Integer, tipId As Integer)
+        Public Shared Sub ComponentUpdateLangTextBalloonTipText(component As Control, balloon As DevComponents.DotNetBar.BalloonTip, textId As Integer, tipId As Integer)
             ComponentUpdateLangText(component, textId)
             Dim tip As String = LanguageItemValue(tipId)
             If tip <> "" Then balloon.SetBalloonText(component, tip)

@@ -124,7 +124,7 @@ Public Class Windows11ManagerTests
         Dim f = Open()
         Dim systemDrive As String = W11MPCL.KnownFolder.Folder_SystemPartitionWithColon
         Assert.DoesNotContain(f.atDiskWP.Nodes.Cast(Of Node), Function(n) n.Cells(1).Text.Contains(systemDrive))
-        Assert.False(f.btnXEnableDiskWriteProtecion.Enabled)
+        Assert.False(f.btnXEnableDiskWriteProtection.Enabled)
         ' The script names are hidden strings, so the scripts would be written to the temporary
         ' folder itself; the test names them.
         Dim script As String = Path.GetTempFileName()
@@ -135,16 +135,16 @@ Public Class Windows11ManagerTests
         partition.Cells.Add(New Cell("True"))
         f.atDiskWP.Nodes.Add(partition)
         f.atDiskWP.SelectedNode = partition
-        Assert.True(f.btnXEnableDiskWriteProtecion.Enabled AndAlso f.btnXRestoreDiskWriteProtection.Enabled)
+        Assert.True(f.btnXEnableDiskWriteProtection.Enabled AndAlso f.btnXRestoreDiskWriteProtection.Enabled)
 
         ' The disk is bootable, so each click also shows the warning toast, a form owned by f.
         ' diskpart can't start here, so each click also shows that error.
         Answer(DialogResult.OK)
-        Click(f, "btnXEnableDiskWriteProtecion_Click")
+        Click(f, "btnXEnableDiskWriteProtection_Click")
         Assert.Equal({"select disk 7", "attributes disk set readonly"}, File.ReadAllLines(script))
         Assert.Single(f.OwnedForms)
         Answer(DialogResult.OK)
-        Click(f, "btnXRestore_Click")
+        Click(f, "btnXRestoreDiskWriteProtection_Click")
         Assert.Equal({"select disk 7", "attributes disk clear readonly"}, File.ReadAllLines(script))
         Assert.Equal(2, f.OwnedForms.Length)
         File.Delete(script)
@@ -153,7 +153,7 @@ Public Class Windows11ManagerTests
 
     <Fact>
     Public Sub RemovableStorageSavesWhatTheGroupAllowsAndRestoreClearsAll()
-        Dim security As New Moudle_Function.MyClsSysSecurity
+        Dim security As New Module_Function.MyClsSysSecurity
         security.EnableWriteProtect = True
         security.DenyRemovableDevices = True
         Try
@@ -186,7 +186,7 @@ Public Class Windows11ManagerTests
 
     <Fact>
     Public Sub RestrictedProgramsLoadRemoveSaveAndAnEmptyListRestores()
-        Dim security As New Moudle_Function.MyClsSysSecurity
+        Dim security As New Module_Function.MyClsSysSecurity
         Using list As RegistryKey = Registry.CurrentUser.CreateSubKey(Explorer & "\DisallowRun")
             list.SetValue("1", "game.exe")
             list.SetValue("2", "chat.exe")
@@ -218,7 +218,7 @@ Public Class Windows11ManagerTests
     <Fact>
     Public Sub AllowedProgramsAddSaveAndAnEmptyListRestores()
         Dim f = Open()
-        Dim security = CType(f.GetType().GetField("o_MyClsSysSecurity", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Moudle_Function.MyClsSysSecurity)
+        Dim security = CType(f.GetType().GetField("o_MyClsSysSecurity", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Module_Function.MyClsSysSecurity)
         Try
             security.AddCanRunLivItem(f.atProgramRun, "/opt/tools/editor.exe")
             security.AddCanRunLivItem(f.atProgramRun, "/opt/tools/viewer.exe")
@@ -248,9 +248,9 @@ Public Class Windows11ManagerTests
         Dim drives = DriveInfo.GetDrives().Where(Function(d) d.IsReady AndAlso (d.DriveType = DriveType.Fixed OrElse d.DriveType = DriveType.Removable))
         Assert.Equal(drives.Select(Function(d) d.Name & d.DriveFormat), f.atDiskImmunity.Nodes.Cast(Of Node).Select(Function(n) n.Text & n.Cells(3).Text))
         f.cbImmunitySelectAll.Checked = True
-        Click(f, "chbImmunitySelectAll_Click")
+        Click(f, "cbImmunitySelectAll_Click")
         Assert.True(f.atDiskImmunity.Nodes.Cast(Of Node).All(Function(n) n.Checked))
-        Assert.True(f.btnXImmunize.Enabled AndAlso f.btnXUnimmunition.Enabled)
+        Assert.True(f.btnXImmunize.Enabled AndAlso f.btnXUnimmunize.Enabled)
 
         ' Drive Q: is a folder "Q:" in a scratch current directory. Under MONO_IOMAP Mono's Exists
         ' and CreateDirectory take Q:\AutoRun as one name with a backslash, but Delete takes it as
@@ -276,7 +276,7 @@ Public Class Windows11ManagerTests
             Dim autoRun As String = Directory.CreateDirectory(Path.Combine(scratch, "Q:", "AutoRun")).FullName
             checkQ()
             Assert.True(Directory.Exists(autoRun))
-            Invoke(f, "btnXUnimmunition_Click", f.btnXUnimmunition, EventArgs.Empty)
+            Invoke(f, "btnXUnimmunize_Click", f.btnXUnimmunize, EventArgs.Empty)
             Assert.False(Directory.Exists(autoRun))
         Finally
             Environment.CurrentDirectory = home

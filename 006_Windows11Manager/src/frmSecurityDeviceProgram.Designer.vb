@@ -46,7 +46,7 @@ Partial Class frmSecurityDeviceProgram
         Me.ElementStyle2 = New DevComponents.DotNetBar.ElementStyle()
         Me.ElementStyle3 = New DevComponents.DotNetBar.ElementStyle()
         Me.sbDiskWriteProtection = New DevComponents.DotNetBar.Controls.SymbolBox()
-        Me.btnXEnableDiskWriteProtecion = New DevComponents.DotNetBar.ButtonX()
+        Me.btnXEnableDiskWriteProtection = New DevComponents.DotNetBar.ButtonX()
         Me.btnXRestoreDiskWriteProtection = New DevComponents.DotNetBar.ButtonX()
         Me.cbbDeny_All = New System.Windows.Forms.CheckBox()
         Me.grbDeny_All = New System.Windows.Forms.GroupBox()
@@ -75,7 +75,7 @@ Partial Class frmSecurityDeviceProgram
         Me.btnXAddRunExe = New DevComponents.DotNetBar.ButtonX()
         Me.gbRestrictEXE = New System.Windows.Forms.GroupBox()
         Me.atRestrictedProgram = New DevComponents.AdvTree.AdvTree()
-        Me.chRestricedProgramName = New DevComponents.AdvTree.ColumnHeader()
+        Me.chRestrictedProgramName = New DevComponents.AdvTree.ColumnHeader()
         Me.chRestrictedProgramPath = New DevComponents.AdvTree.ColumnHeader()
         Me.NodeConnector3 = New DevComponents.AdvTree.NodeConnector()
         Me.ElementStyle4 = New DevComponents.DotNetBar.ElementStyle()
@@ -88,7 +88,7 @@ Partial Class frmSecurityDeviceProgram
         Me.stcpDiskImmunity = New DevComponents.DotNetBar.SuperTabControlPanel()
         Me.sbImmunityHelp = New DevComponents.DotNetBar.Controls.SymbolBox()
         Me.cbImmunitySelectAll = New System.Windows.Forms.CheckBox()
-        Me.btnXUnimmunition = New DevComponents.DotNetBar.ButtonX()
+        Me.btnXUnimmunize = New DevComponents.DotNetBar.ButtonX()
         Me.btnXImmunize = New DevComponents.DotNetBar.ButtonX()
         Me.btnxSystemAutoPlay = New DevComponents.DotNetBar.ButtonX()
         Me.atDiskImmunity = New DevComponents.AdvTree.AdvTree()
@@ -502,7 +502,7 @@ Partial Class frmSecurityDeviceProgram
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.gbDiskWriteProtection.Controls.Add(Me.atDiskWP)
         Me.gbDiskWriteProtection.Controls.Add(Me.sbDiskWriteProtection)
-        Me.gbDiskWriteProtection.Controls.Add(Me.btnXEnableDiskWriteProtecion)
+        Me.gbDiskWriteProtection.Controls.Add(Me.btnXEnableDiskWriteProtection)
         Me.gbDiskWriteProtection.Controls.Add(Me.btnXRestoreDiskWriteProtection)
         Me.gbDiskWriteProtection.Location = New System.Drawing.Point(12, 276)
         Me.gbDiskWriteProtection.Name = "gbDiskWriteProtection"
@@ -598,18 +598,18 @@ Partial Class frmSecurityDeviceProgram
         Me.sbDiskWriteProtection.SymbolSet = DevComponents.DotNetBar.eSymbolSet.Material
         Me.sbDiskWriteProtection.TabIndex = 1
         '
-        'btnXEnableDiskWriteProtecion
+        'btnXEnableDiskWriteProtection
         '
-        Me.btnXEnableDiskWriteProtecion.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
-        Me.btnXEnableDiskWriteProtecion.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnXEnableDiskWriteProtecion.ColorTable = DevComponents.DotNetBar.eButtonColor.Flat
-        Me.btnXEnableDiskWriteProtecion.Enabled = False
-        Me.btnXEnableDiskWriteProtecion.Location = New System.Drawing.Point(666, 222)
-        Me.btnXEnableDiskWriteProtecion.Name = "btnXEnableDiskWriteProtecion"
-        Me.btnXEnableDiskWriteProtecion.Size = New System.Drawing.Size(86, 29)
-        Me.btnXEnableDiskWriteProtecion.Style = DevComponents.DotNetBar.eDotNetBarStyle.StyleManagerControlled
-        Me.btnXEnableDiskWriteProtecion.TabIndex = 2
-        Me.btnXEnableDiskWriteProtecion.Text = "Enable"
+        Me.btnXEnableDiskWriteProtection.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.btnXEnableDiskWriteProtection.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnXEnableDiskWriteProtection.ColorTable = DevComponents.DotNetBar.eButtonColor.Flat
+        Me.btnXEnableDiskWriteProtection.Enabled = False
+        Me.btnXEnableDiskWriteProtection.Location = New System.Drawing.Point(666, 222)
+        Me.btnXEnableDiskWriteProtection.Name = "btnXEnableDiskWriteProtection"
+        Me.btnXEnableDiskWriteProtection.Size = New System.Drawing.Size(86, 29)
+        Me.btnXEnableDiskWriteProtection.Style = DevComponents.DotNetBar.eDotNetBarStyle.StyleManagerControlled
+        Me.btnXEnableDiskWriteProtection.TabIndex = 2
+        Me.btnXEnableDiskWriteProtection.Text = "Enable"
         '
         'btnXRestoreDiskWriteProtection
         '
@@ -930,7 +930,7 @@ Partial Class frmSecurityDeviceProgram
         '
         Me.atRestrictedProgram.BackgroundStyle.Class = "TreeBorderKey"
         Me.atRestrictedProgram.BackgroundStyle.CornerType = DevComponents.DotNetBar.eCornerType.Square
-        Me.atRestrictedProgram.Columns.Add(Me.chRestricedProgramName)
+        Me.atRestrictedProgram.Columns.Add(Me.chRestrictedProgramName)
         Me.atRestrictedProgram.Columns.Add(Me.chRestrictedProgramPath)
         Me.atRestrictedProgram.DragDropEnabled = False
         Me.atRestrictedProgram.DragDropNodeCopyEnabled = False
@@ -946,11 +946,11 @@ Partial Class frmSecurityDeviceProgram
         Me.atRestrictedProgram.Styles.Add(Me.ElementStyle5)
         Me.atRestrictedProgram.TabIndex = 0
         '
-        'chRestricedProgramName
+        'chRestrictedProgramName
         '
-        Me.chRestricedProgramName.Name = "chRestricedProgramName"
-        Me.chRestricedProgramName.Text = "Name"
-        Me.chRestricedProgramName.Width.Absolute = 140
+        Me.chRestrictedProgramName.Name = "chRestrictedProgramName"
+        Me.chRestrictedProgramName.Text = "Name"
+        Me.chRestrictedProgramName.Width.Absolute = 140
         '
         'chRestrictedProgramPath
         '
@@ -1039,7 +1039,7 @@ Partial Class frmSecurityDeviceProgram
         '
         Me.stcpDiskImmunity.Controls.Add(Me.sbImmunityHelp)
         Me.stcpDiskImmunity.Controls.Add(Me.cbImmunitySelectAll)
-        Me.stcpDiskImmunity.Controls.Add(Me.btnXUnimmunition)
+        Me.stcpDiskImmunity.Controls.Add(Me.btnXUnimmunize)
         Me.stcpDiskImmunity.Controls.Add(Me.btnXImmunize)
         Me.stcpDiskImmunity.Controls.Add(Me.btnxSystemAutoPlay)
         Me.stcpDiskImmunity.Controls.Add(Me.atDiskImmunity)
@@ -1076,18 +1076,18 @@ Partial Class frmSecurityDeviceProgram
         Me.cbImmunitySelectAll.Text = "Select All"
         Me.cbImmunitySelectAll.UseVisualStyleBackColor = True
         '
-        'btnXUnimmunition
+        'btnXUnimmunize
         '
-        Me.btnXUnimmunition.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
-        Me.btnXUnimmunition.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnXUnimmunition.ColorTable = DevComponents.DotNetBar.eButtonColor.Flat
-        Me.btnXUnimmunition.Enabled = False
-        Me.btnXUnimmunition.Location = New System.Drawing.Point(726, 502)
-        Me.btnXUnimmunition.Name = "btnXUnimmunition"
-        Me.btnXUnimmunition.Size = New System.Drawing.Size(142, 29)
-        Me.btnXUnimmunition.Style = DevComponents.DotNetBar.eDotNetBarStyle.StyleManagerControlled
-        Me.btnXUnimmunition.TabIndex = 5
-        Me.btnXUnimmunition.Text = "Cancel Immunization"
+        Me.btnXUnimmunize.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.btnXUnimmunize.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnXUnimmunize.ColorTable = DevComponents.DotNetBar.eButtonColor.Flat
+        Me.btnXUnimmunize.Enabled = False
+        Me.btnXUnimmunize.Location = New System.Drawing.Point(726, 502)
+        Me.btnXUnimmunize.Name = "btnXUnimmunize"
+        Me.btnXUnimmunize.Size = New System.Drawing.Size(142, 29)
+        Me.btnXUnimmunize.Style = DevComponents.DotNetBar.eDotNetBarStyle.StyleManagerControlled
+        Me.btnXUnimmunize.TabIndex = 5
+        Me.btnXUnimmunize.Text = "Cancel Immunization"
         '
         'btnXImmunize
         '
@@ -1275,7 +1275,7 @@ Partial Class frmSecurityDeviceProgram
     Friend WithEvents stcpRestrictPrograms As DevComponents.DotNetBar.SuperTabControlPanel
     Friend WithEvents gbRestrictEXE As System.Windows.Forms.GroupBox
     Friend WithEvents atRestrictedProgram As DevComponents.AdvTree.AdvTree
-    Friend WithEvents chRestricedProgramName As DevComponents.AdvTree.ColumnHeader
+    Friend WithEvents chRestrictedProgramName As DevComponents.AdvTree.ColumnHeader
     Friend WithEvents chRestrictedProgramPath As DevComponents.AdvTree.ColumnHeader
     Friend WithEvents NodeConnector3 As DevComponents.AdvTree.NodeConnector
     Friend WithEvents ElementStyle4 As DevComponents.DotNetBar.ElementStyle

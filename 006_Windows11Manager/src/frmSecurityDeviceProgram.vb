@@ -39,7 +39,7 @@ Partial Public Class frmSecurityDeviceProgram
     Friend WithEvents ElementStyle8 As DevComponents.DotNetBar.ElementStyle
     Friend WithEvents ElementStyle9 As DevComponents.DotNetBar.ElementStyle
     Friend WithEvents btnXImmunize As DevComponents.DotNetBar.ButtonX
-    Friend WithEvents btnXUnimmunition As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents btnXUnimmunize As DevComponents.DotNetBar.ButtonX
     Friend WithEvents cbImmunitySelectAll As System.Windows.Forms.CheckBox
     Friend WithEvents stiDiskImmunity As DevComponents.DotNetBar.SuperTabItem
     Friend WithEvents sbHidePartitionHelp As DevComponents.DotNetBar.Controls.SymbolBox
@@ -67,21 +67,21 @@ Partial Public Class frmSecurityDeviceProgram
     Friend WithEvents NodeConnector2 As DevComponents.AdvTree.NodeConnector
     Friend WithEvents ElementStyle2 As DevComponents.DotNetBar.ElementStyle
     Friend WithEvents ElementStyle3 As DevComponents.DotNetBar.ElementStyle
-    Friend WithEvents btnXEnableDiskWriteProtecion As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents btnXEnableDiskWriteProtection As DevComponents.DotNetBar.ButtonX
     Friend WithEvents btnXRestoreDiskWriteProtection As DevComponents.DotNetBar.ButtonX
 
     ''' <summary>
     ''' Each window instance gets its own instance, created during construction, so no state is
     ''' shared between two open windows.
     ''' </summary>
-    Private o_MyClsSysSecurity As New Moudle_Function.MyClsSysSecurity
+    Private o_MyClsSysSecurity As New Module_Function.MyClsSysSecurity
     ''' <summary>
     ''' 检查所有子节点
     ''' </summary>
     ''' <remarks></remarks>
     Private checkingAll As Boolean
 
-    '22 hide partition =================================================================
+    ' Hide partition =================================================================
     Dim str1 As String = StringTable.GetString(83462)
     ''' <summary>
     ''' These lookups, together with str1 above, run once per window instance, in declaration order.
@@ -94,7 +94,7 @@ Partial Public Class frmSecurityDeviceProgram
     Dim str6 As String = StringTable.GetString(85172)
     Dim str7 As String = StringTable.GetString(85700)
 
-    '33 restrict programs =================================================================
+    ' Restrict programs =================================================================
     Dim str8 As String = StringTable.GetString(85834)
     ''' <summary>
     ''' As with the hide partition block, each value is fixed when the window is constructed.

@@ -30,13 +30,12 @@ Partial Public Class frmSecurityDeviceProgram
                         sDevID = sDevID & ", " & aItem
                     End If
                 Next
-                Dim sDevIDMS As String = sDevID
                 Dim sBootableMS As String = _item.Bootable.ToString()
                 ' Element 0 and element 1 of the FormatBytes result are joined with no separator
                 ' between them.
                 Dim sLengthMS As String = FormatUnit.FormatBytes(_item.Size)(0) & FormatUnit.FormatBytes(_item.Size)(1)
                 Dim oNode As New Node(str)
-                oNode.Cells.Add(New Cell(sDevIDMS))
+                oNode.Cells.Add(New Cell(sDevID))
                 oNode.Cells.Add(New Cell(sBootableMS))
                 oNode.Cells.Add(New Cell(sLengthMS))
                 ' The click handlers pass this disk index to the diskpart script as the disk number.
@@ -72,12 +71,12 @@ Partial Public Class frmSecurityDeviceProgram
                 If CreateRestoreScript(CType(DiskID, Integer)) = False Then Exit Try
                 objProcess.StartInfo.Arguments = " /s " & Chr(34) & diskRestoreFileName & Chr(34)
             End If
-            Dim intl As Boolean = objProcess.Start
+            objProcess.Start()
             objProcess.WaitForExit()
             ' The output is read to its end and thrown away. Nothing from diskpart is checked.
             Dim outPut As StreamReader = objProcess.StandardOutput
             Do While outPut.EndOfStream = False
-                Dim sl As String = outPut.ReadLine
+                outPut.ReadLine()
             Loop
             outPut.Close()
             objProcess.Close()
@@ -119,7 +118,7 @@ Partial Public Class frmSecurityDeviceProgram
         Return False
     End Function
 
-    Private Sub btnXEnableDiskWriteProtecion_Click(sender As Object, e As EventArgs) Handles btnXEnableDiskWriteProtecion.Click
+    Private Sub btnXEnableDiskWriteProtection_Click(sender As Object, e As EventArgs) Handles btnXEnableDiskWriteProtection.Click
         ' SelectedNode is not Nothing here, because SetControlStatusDWP enables this button only
         ' while a node is selected.
         SetDiskReadOnly(True, atDiskWP.SelectedNode.Tag.ToString)
@@ -128,7 +127,7 @@ Partial Public Class frmSecurityDeviceProgram
         End If
     End Sub
 
-    Private Sub btnXRestore_Click(sender As Object, e As EventArgs) Handles btnXRestoreDiskWriteProtection.Click
+    Private Sub btnXRestoreDiskWriteProtection_Click(sender As Object, e As EventArgs) Handles btnXRestoreDiskWriteProtection.Click
         SetDiskReadOnly(False, atDiskWP.SelectedNode.Tag.ToString)
         If atDiskWP.SelectedNode.Cells(2).Text.Contains("True") Then
             ShowHelpTip.ToastNotification(Me, str7, 5000, DevComponents.DotNetBar.eToastPosition.MiddleCenter)
@@ -143,10 +142,10 @@ Partial Public Class frmSecurityDeviceProgram
         ' The enable and restore buttons both need a selected partition. Clicking either one reads
         ' SelectedNode.Tag.
         If atDiskWP.SelectedNode IsNot Nothing Then
-            btnXEnableDiskWriteProtecion.Enabled = True
+            btnXEnableDiskWriteProtection.Enabled = True
             btnXRestoreDiskWriteProtection.Enabled = True
         Else
-            btnXEnableDiskWriteProtecion.Enabled = False
+            btnXEnableDiskWriteProtection.Enabled = False
             btnXRestoreDiskWriteProtection.Enabled = False
         End If
     End Sub
@@ -223,7 +222,7 @@ Partial Public Class frmSecurityDeviceProgram
         RefreshSettings.AskToRestartExplorer()
     End Sub
 
-    Private Sub dgvxPCR_SelectionChanged(sender As Object, e As EventArgs) Handles atProgramRun.SelectedIndexChanged
+    Private Sub atProgramRun_SelectionChanged(sender As Object, e As EventArgs) Handles atProgramRun.SelectedIndexChanged
         SetControlStatusPCR()
     End Sub
 
@@ -236,9 +235,9 @@ Partial Public Class frmSecurityDeviceProgram
     End Sub
 #End Region
 
-#Region "U"
+#Region "Immunity"
 
-    Private Sub initImmunition()
+    Private Sub InitImmunization()
         ' Only ready fixed and removable drives are listed. A drive that throws while being read
         ' is skipped, and DoEvents keeps the form repainting between drives.
         For Each DriveInfo As System.IO.DriveInfo In System.IO.DriveInfo.GetDrives
@@ -297,7 +296,7 @@ Partial Public Class frmSecurityDeviceProgram
         Dim isNTFS As Boolean
         For Each oNode As Node In atDiskImmunity.Nodes
             If oNode.Checked Then
-                ' Cell 3 holds the DriveFormat text added in initImmunition.
+                ' Cell 3 holds the DriveFormat text added in InitImmunization.
                 If oNode.Cells(3).Text.Trim.ToLower = "ntfs" Then
                     isNTFS = True
                 Else
@@ -308,7 +307,7 @@ Partial Public Class frmSecurityDeviceProgram
         Next
         ' The tree is rebuilt to refresh the AutoRun markers, so every check state is lost.
         atDiskImmunity.Nodes.Clear()
-        initImmunition()
+        InitImmunization()
         FormSetting.WaitCursor(False, Me, sender)
         ShowHelpTip.ToastNotification(Me, str13, 5000, DevComponents.DotNetBar.eToastPosition.MiddleCenter)
     End Sub
@@ -321,7 +320,7 @@ Partial Public Class frmSecurityDeviceProgram
             Try
                 File.Delete(aFolder)
             Catch ex As Exception
-                Dim dr As DialogResult = MessageBox.Show(ex.Message)
+                MessageBox.Show(ex.Message)
                 Exit Sub
             End Try
         End If
@@ -363,9 +362,9 @@ Partial Public Class frmSecurityDeviceProgram
                 ' hidden but its permissions are unchanged.
                 If Not DetectNTFS(DriveLetter) Then Exit Sub
             End If
-            ' The first argument is True here and False in btnXUnimmunition_Click, where this call
+            ' The first argument is True here and False in btnXUnimmunize_Click, where this call
             ' is reversed.
-            Dim bSuccess1 As Boolean = FilePermission.ChangeFileDirPermission(DriveLetter & ":\AutoRun", True, False)
+            FilePermission.ChangeFileDirPermission(DriveLetter & ":\AutoRun", True, False)
         Catch ex As Exception
         End Try
     End Sub
@@ -385,7 +384,7 @@ Partial Public Class frmSecurityDeviceProgram
         Return False
     End Function
 
-    Private Sub btnXUnimmunition_Click(sender As Object, e As EventArgs) Handles btnXUnimmunition.Click
+    Private Sub btnXUnimmunize_Click(sender As Object, e As EventArgs) Handles btnXUnimmunize.Click
         FormSetting.WaitCursor(True, Me, sender)
         For Each oNode As Node In atDiskImmunity.Nodes
             If oNode.Checked Then
@@ -394,7 +393,7 @@ Partial Public Class frmSecurityDeviceProgram
                     ' The permission call runs only for NTFS drives, matching where immunizing set
                     ' it, and always before the delete.
                     If oNode.Cells(3).Text.Trim.ToLower = "ntfs" Then
-                        Dim bSuccess1 As Boolean = FilePermission.ChangeFileDirPermission(autoRunPath, False, False)
+                        FilePermission.ChangeFileDirPermission(autoRunPath, False, False)
                     End If
                     Try
                         ' A non-recursive delete leaves a folder that is not empty in place, and
@@ -406,12 +405,12 @@ Partial Public Class frmSecurityDeviceProgram
             End If
         Next
         atDiskImmunity.Nodes.Clear()
-        initImmunition()
+        InitImmunization()
         FormSetting.WaitCursor(False, Me, sender)
         ShowHelpTip.ToastNotification(Me, str13, 5000, DevComponents.DotNetBar.eToastPosition.MiddleCenter)
     End Sub
 
-    Private Sub chbImmunitySelectAll_Click(sender As Object, e As EventArgs) Handles cbImmunitySelectAll.Click
+    Private Sub cbImmunitySelectAll_Click(sender As Object, e As EventArgs) Handles cbImmunitySelectAll.Click
         ' checkingAll makes AfterCheck skip its per-node update during the bulk change. A single
         ' status update follows instead.
         checkingAll = True
@@ -428,12 +427,12 @@ Partial Public Class frmSecurityDeviceProgram
     Private Sub SetControlStatusDI()
         If SetAdvTree.GetCheckedVisibleNodeCount(atDiskImmunity.Nodes) = 0 Then
             btnXImmunize.Enabled = False
-            btnXUnimmunition.Enabled = False
+            btnXUnimmunize.Enabled = False
             ' Unticks select-all once nothing is checked, so the box matches the tree.
             cbImmunitySelectAll.Checked = False
         Else
             btnXImmunize.Enabled = True
-            btnXUnimmunition.Enabled = True
+            btnXUnimmunize.Enabled = True
         End If
     End Sub
 
@@ -443,7 +442,7 @@ Partial Public Class frmSecurityDeviceProgram
                 ' Opens the AutoPlay page of Control Panel by its canonical name.
                 .StartInfo.FileName = "control"
                 .StartInfo.Arguments = "/name Microsoft.AutoPlay"
-                Dim PID As Boolean = .Start
+                .Start()
             End With
         Catch ex As Exception
         End Try

@@ -19,18 +19,13 @@ Partial Public Class frmSecurityDeviceProgram
     Private WithEvents rbUSBFullAccess As System.Windows.Forms.RadioButton
     Private WithEvents rbUSBReadOnly As System.Windows.Forms.RadioButton
 
-#Region "Variables Declarations"
-
-
-#End Region
-
 #Region "Form Events"
 
     ''' <summary>
     ''' Runs once per form instance. It sets up every section first and attaches the help balloons
     ''' last.
     ''' </summary>
-    Private Sub frmSecDrvProgram_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmSecurityDeviceProgram_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' Must run before the balloon setup below. That setup copies the group box texts and str1
         ' to str6 as they are at that moment. Strings are immutable, so assigning a new text to a
@@ -41,7 +36,7 @@ Partial Public Class frmSecurityDeviceProgram
         InitStorageDevices()
         initRestrictExe()
         initCanRun()
-        initImmunition()
+        InitImmunization()
 
         ' The balloon heading is taken from the section's own title, so it always matches the
         ' visible group box caption.

@@ -3,7 +3,7 @@ Imports DevComponents.AdvTree
 Imports DevComponents.DotNetBar
 Imports W11MPCL
 
-Module Moudle_Function
+Module Module_Function
 
     ''' <summary>
     ''' The drive, removable storage and program policies the security form edits, each kept in

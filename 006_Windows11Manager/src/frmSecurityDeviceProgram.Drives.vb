@@ -2,10 +2,9 @@ Imports System.IO
 Imports DevComponents.AdvTree
 Imports DevComponents.DotNetBar
 Imports Microsoft.Win32
-Imports Microsoft.Win32.TaskScheduler
 Imports System.Threading
 Imports System.Security.AccessControl
-Imports Windows11Manager.Moudle_Function
+Imports Windows11Manager.Module_Function
 Imports W11MPCL
 Imports W11MPCL.MultiLanguage
 Imports W11MPCL.ExternalLng
@@ -55,7 +54,7 @@ Partial Public Class frmSecurityDeviceProgram
             ComponentUpdateLangText(chDiskPartition, 21)
             ComponentUpdateLangText(chDiskType, 84)
             ComponentUpdateLangText(chDiskSize, 132)
-            ComponentUpdateLangText(btnXEnableDiskWriteProtecion, 1410)
+            ComponentUpdateLangText(btnXEnableDiskWriteProtection, 1410)
             ComponentUpdateLangText(btnXRestoreDiskWriteProtection, 116)
 
             ComponentUpdateLangText(cbbDeny_All, 2284)
@@ -63,14 +62,14 @@ Partial Public Class frmSecurityDeviceProgram
             ComponentUpdateLangText(rbUSBFullAccess, 2286)
             ComponentUpdateLangText(rbUSBReadOnly, 2288)
             ComponentUpdateLangText(rbUSBDisabled, 484)
-            ComponentUpdateLangTextBallooTipText(cbDenyRemovableDevices, BalloonTip1, 2639, 2640)
-            ComponentUpdateLangTextBallooTipText(cbDisableOnSoftRemove, BalloonTip1, 2293, 2294)
-            ComponentUpdateLangTextBallooTipText(cbDisableRemovableDriveIndexing, BalloonTip1, 2484, 2485)
+            ComponentUpdateLangTextBalloonTipText(cbDenyRemovableDevices, BalloonTip1, 2639, 2640)
+            ComponentUpdateLangTextBalloonTipText(cbDisableOnSoftRemove, BalloonTip1, 2293, 2294)
+            ComponentUpdateLangTextBalloonTipText(cbDisableRemovableDriveIndexing, BalloonTip1, 2484, 2485)
             ComponentUpdateLangText(btnXRestoreRemovableStorage, 116)
             ComponentUpdateLangText(btnXSaveRemovableStorage, 47)
 
             ComponentUpdateLangText(gbRestrictEXE, 2295)
-            ComponentUpdateLangText(chRestricedProgramName, 6)
+            ComponentUpdateLangText(chRestrictedProgramName, 6)
             ComponentUpdateLangText(chRestrictedProgramPath, 7)
             ComponentUpdateLangText(btnXAddRestrictEXE, 87)
             ComponentUpdateLangText(btnXRemoveRestrictExe, 45)
@@ -92,7 +91,7 @@ Partial Public Class frmSecurityDeviceProgram
             ComponentUpdateLangText(cbImmunitySelectAll, 2)
             ComponentUpdateLangText(btnxSystemAutoPlay, 2298)
             ComponentUpdateLangText(btnXImmunize, 2299)
-            ComponentUpdateLangText(btnXUnimmunition, 2300)
+            ComponentUpdateLangText(btnXUnimmunize, 2300)
 
             StringUpdateLangText(Me.str1, 3012, "Confirm to unmount the partition?")
             StringUpdateLangText(Me.str2, 2301, "Immunity Drives: ")
@@ -179,7 +178,7 @@ Partial Public Class frmSecurityDeviceProgram
 
             SetAdvTreeNodeHeight(anode)
 
-            Dim n As Integer = atHideDrive.Nodes.Add(anode)
+            atHideDrive.Nodes.Add(anode)
         Next
         ' This runs after every row exists, so the stored settings can be applied to the switches
         ' in place.
@@ -194,10 +193,7 @@ Partial Public Class frmSecurityDeviceProgram
         Try
             For Each drive As DriveInfo In DriveInfo.GetDrives()
                 If drive.Name = DriveLetter Then
-                    Select Case 1
-                        Case 1
-                            Return drive.VolumeLabel
-                    End Select
+                    Return drive.VolumeLabel
                 End If
             Next
         Catch ex As Exception
@@ -253,24 +249,20 @@ Partial Public Class frmSecurityDeviceProgram
             Catch ex As Exception
             End Try
             If driveletter <> "" Then
-                Select Case 1
-                    Case 1
-                        driveletter &= "\"
-                        listUsedLetters.Add(driveletter.Substring(0, 2))
-                        Dim str As String
-                        If volumeLabel <> "" Then
-                            str = driveletter & " (" & volumeLabel & ")"
-                        Else
-                            str = driveletter
-                        End If
-                        Dim anode As New Node(str)
-                        anode.Image = MyClsIcon.GetFileFolderDefaultImage(driveletter, MyClsIcon.IconSize.Large)
-                        ' Tag holds the WMI volume Name, which mountvol takes as the target when a
-                        ' letter is assigned.
-                        anode.Tag = objItem.Name
-                        Dim n As Integer = atVolume.Nodes.Add(anode)
-                        Exit Select
-                End Select
+                driveletter &= "\"
+                listUsedLetters.Add(driveletter.Substring(0, 2))
+                Dim str As String
+                If volumeLabel <> "" Then
+                    str = driveletter & " (" & volumeLabel & ")"
+                Else
+                    str = driveletter
+                End If
+                Dim anode As New Node(str)
+                anode.Image = MyClsIcon.GetFileFolderDefaultImage(driveletter, MyClsIcon.IconSize.Large)
+                ' Tag holds the WMI volume Name, which mountvol takes as the target when a
+                ' letter is assigned.
+                anode.Tag = objItem.Name
+                atVolume.Nodes.Add(anode)
             Else
                 ' A volume without a letter is listed by its label and styled as critical. These
                 ' are the nodes that Mount can act on.
@@ -296,7 +288,7 @@ Partial Public Class frmSecurityDeviceProgram
                 .Arguments = driveletter & " /d"
                 .CreateNoWindow = True
             End With
-            Dim isStarted As Boolean = myprocess.Start()
+            myprocess.Start()
             ' The process must finish and the system must settle before the volume list is queried
             ' again. Otherwise the refresh can still show the old letter.
             myprocess.WaitForExit()
@@ -314,7 +306,7 @@ Partial Public Class frmSecurityDeviceProgram
         epUnmountPartition.Visible = True
     End Sub
 
-    Private Sub ExpandablePanel1_VisibleChanged(sender As Object, e As EventArgs) Handles epUnmountPartition.VisibleChanged
+    Private Sub epUnmountPartition_VisibleChanged(sender As Object, e As EventArgs) Handles epUnmountPartition.VisibleChanged
         If epUnmountPartition.Visible Then
             ' All 26 letters are offered here, unlike the drive-hiding list, which covers only C
             ' to Z.
@@ -340,7 +332,7 @@ Partial Public Class frmSecurityDeviceProgram
                 .Arguments = driveletter & " " & devicePath
                 .CreateNoWindow = True
             End With
-            Dim isStarted As Boolean = myprocess.Start()
+            myprocess.Start()
             myprocess.WaitForExit()
             myprocess.Close()
             Thread.Sleep(500)
@@ -348,7 +340,7 @@ Partial Public Class frmSecurityDeviceProgram
             epUnmountPartition.Visible = False
             ShowHelpTip.ToastNotification(Me, str13, 3000, eToastPosition.MiddleCenter)
         Catch ex As Exception
-            Dim result As DialogResult = MessageBox.Show(ex.Message)
+            MessageBox.Show(ex.Message)
             Exit Sub
         End Try
     End Sub
@@ -445,7 +437,7 @@ Partial Public Class frmSecurityDeviceProgram
         End If
     End Sub
 
-    Private Sub chbDeny_All_CheckedChanged(sender As Object, e As EventArgs) Handles cbbDeny_All.CheckedChanged
+    Private Sub cbbDeny_All_CheckedChanged(sender As Object, e As EventArgs) Handles cbbDeny_All.CheckedChanged
         ' Deny_All overrides the finer settings, so they are greyed out while it is on.
         grbDeny_All.Enabled = Not (cbbDeny_All.Checked)
     End Sub
